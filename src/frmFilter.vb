@@ -242,6 +242,9 @@ Public Class frmFilter
         ' A ListViewItem can belong to only one ListView, so a clone is added. Its Tag and text
         ' are carried over, and the same column may be selected more than once.
         itnew = itold.Clone
+        ' Mono raises SelectedIndexChanged inside Add for a selected clone, before the list can
+        ' scroll to it; the clone is selected below once it is in the list.
+        itnew.Selected = False
 
         ListViewSelected.Items.Add(itnew)
 

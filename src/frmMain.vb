@@ -348,7 +348,11 @@ Public Class frmMain
 #Region " Local Event  Procedures"
 
     Private Sub frmTrips_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        ' Data is saved on every close, including File Exit, before QuitApp runs.
+        ' Data is saved on every close, including File Exit, before QuitApp runs. QuitApp's
+        ' Application.Exit raises this event again on Mono, so the second call returns at once.
+        Static bClosing As Boolean
+        If bClosing Then Return
+        bClosing = True
         myDS.DataSaveToDisk()
         QuitApp()
     End Sub

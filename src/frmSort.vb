@@ -235,7 +235,11 @@ Public Class frmSort
         If ListViewAvailable.Items.Count = 0 Then Return
         myItem = ListViewAvailable.SelectedItems.Item(0)
         ListViewAvailable.Items.Remove(myItem)
+        ' Mono raises SelectedIndexChanged inside Add for a selected item, before the list can
+        ' scroll to it, so the item is selected again once it is in the list.
+        myItem.Selected = False
         ListViewSelected.Items.Add(myItem)
+        myItem.Selected = True
 
         ScreenUpdate()
     End Sub
