@@ -186,12 +186,15 @@ Public Module App
             Return
         End If
         Dim a As Object = Answers.Dequeue()
-        Try
-            If TypeOf a Is String Then Click(top, CStr(a)) Else CType(a, Action(Of Form))(top)
-        Catch ex As Exception
-            Unexpected &= text & ": " & ex.Message & "; "
-            top.Hide()
-        End Try
+        ' Run after this tick returns, so that the dialogs the answer raises are answered in turn.
+        top.BeginInvoke(New Action(Sub()
+                                       Try
+                                           If TypeOf a Is String Then Click(top, CStr(a)) Else CType(a, Action(Of Form))(top)
+                                       Catch ex As Exception
+                                           Unexpected &= text & ": " & ex.Message & "; "
+                                           top.Hide()
+                                       End Try
+                                   End Sub))
     End Sub
 
     ''' <summary>The main window, loaded as the start-up form shows it.</summary>
