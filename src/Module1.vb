@@ -451,6 +451,17 @@ Module Module1
                 'can't access the screen or close the PreView
                 PreView.WindowState = FormWindowState.Maximized
 
+                'Mono's preview gives its print button no action and keeps its own controller on the
+                'document; the button prints the document to the printer as .NET's does
+                For Each bar As Control In PreView.Controls
+                    If TypeOf bar Is ToolBar Then AddHandler CType(bar, ToolBar).ButtonClick,
+                        Sub(s, e)
+                            If e.Button IsNot CType(s, ToolBar).Buttons(0) Then Return
+                            xDoc.PrintController = New StandardPrintController()
+                            xDoc.Print()
+                        End Sub
+                Next
+
                 'Show the PreView as a Dialog Box
                 PreView.ShowDialog()
 

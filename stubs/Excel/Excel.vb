@@ -1,7 +1,7 @@
 ' Stand-in for the spreadsheet program that Tools > Export > Excel starts with
 ' CreateObject("Excel.Application"); that program is a host that this machine cannot have. It keeps
 ' the members ExportToExcel calls, reached by late binding, and when the program makes it visible it
-' writes each sheet's cells to "<sheet name>.txt" in the working folder, a row a line, the cells
+' writes each sheet that holds cells to "<sheet name>.txt" in the working folder, a row a line, the cells
 ' separated by tabs, so that a person sees the export.
 Imports System.Collections.Generic
 Imports System.IO
@@ -21,7 +21,7 @@ Public Class Application
             If Not value Then Return
             For Each book As Workbook In Workbooks.Books
                 For Each sheet As Worksheet In book.Sheets
-                    sheet.Save(Path.Combine(Environment.CurrentDirectory, sheet.Name & ".txt"))
+                    If sheet.Values.Count > 0 Then sheet.Save(Path.Combine(Environment.CurrentDirectory, sheet.Name & ".txt"))
                 Next
             Next
         End Set
