@@ -100,6 +100,7 @@ Public Module App
     Public Sub Fresh(ParamArray rows()() As Object)
         Dim d As DefData = DS()
         SetG("sFin", Nothing)
+        SetG("NowRow", Nothing)
         SetG("gbAutoNote", True)
         SetG("FinYearOption", 0)
         d.Ds.Clear()
@@ -208,6 +209,29 @@ Public Module App
     ''' <summary>The messages shown so far, joined.</summary>
     Public Function Said() As String
         Return String.Join(" | ", Messages)
+    End Function
+
+    ''' <summary>Answers a file dialog with a file's path.</summary>
+    Public Function FileAnswer(file As String) As Action(Of Form)
+        Return Sub(f)
+                   For Each c As Control In All(f)
+                       If c.GetType() Is GetType(ComboBox) Then
+                           c.Text = file
+                           Exit For
+                       End If
+                   Next
+                   Click(f, If(All(f).Any(Function(b) TypeOf b Is Button AndAlso b.Text = "Save"), "Save", "Open"))
+               End Sub
+    End Function
+
+    ''' <summary>Answers an input box with a text.</summary>
+    Public Function Typed(text As String) As Action(Of Form)
+        Return Sub(f)
+                   For Each c As Control In All(f)
+                       If TypeOf c Is TextBox Then c.Text = text
+                   Next
+                   Click(f, "OK")
+               End Sub
     End Function
 
     ''' <summary>Sets the text of controls of a form by name, in pairs of name and text.</summary>

@@ -70,7 +70,7 @@ Public Class PrintTests
                                      Press(f, "butDefault")
                                      Run(f, "listStored_DoubleClick", Nothing, EventArgs.Empty)
                                      f.Close()
-                                 End Sub), "Yes", New Action(Of Form)(AddressOf Named), "Yes", "Yes")
+                                 End Sub), "Yes", Typed("mine"), "Yes", "Yes")
         Assert.StartsWith("mine;ID;0;0;Locked;1;0;Marker;2;0;Purchase;3;0;Cost;4;1;Car;5;1", DS().Sys.Rows(0)("PrintSelSaved").ToString)
         Printer().ReportView()
         Dim l As List(Of String) = Lines()
@@ -81,14 +81,6 @@ Public Class PrintTests
         Assert.Contains("*Total traveled                      500.00", l)
         Assert.Contains("*Total cost                           62.50", l)
         Assert.Contains("Cars                                     2", l)
-    End Sub
-
-    ''' <summary>Answers the input box for a name.</summary>
-    Private Shared Sub Named(f As Form)
-        For Each c As Control In All(f)
-            If TypeOf c Is TextBox Then c.Text = "mine"
-        Next
-        Click(f, "OK")
     End Sub
 
     <Fact>
