@@ -100,10 +100,11 @@ Module Module1
     Public Function ProtectedFiles(ByRef sPath As String) As Boolean
         ProtectedFiles = False
         sPath = sPath.Trim
-        ProtectedFiles = ProtectedFiles Or (sPath = gFileLog)
-        ProtectedFiles = ProtectedFiles Or (sPath = gFileData)
-        ProtectedFiles = ProtectedFiles Or (sPath = gFileHelp)
-        ProtectedFiles = ProtectedFiles Or (sPath = gFileTemp)
+        ' The system paths are built with "\"; Mono's dialogs give "/", so both are compared with "/".
+        ProtectedFiles = ProtectedFiles Or (sPath.Replace("\", "/") = gFileLog.Replace("\", "/"))
+        ProtectedFiles = ProtectedFiles Or (sPath.Replace("\", "/") = gFileData.Replace("\", "/"))
+        ProtectedFiles = ProtectedFiles Or (sPath.Replace("\", "/") = gFileHelp.Replace("\", "/"))
+        ProtectedFiles = ProtectedFiles Or (sPath.Replace("\", "/") = gFileTemp.Replace("\", "/"))
         If ProtectedFiles Then MyCore.Notify("ProtectedFiles", sPath & " is used by the system please choose another file")
         Return ProtectedFiles
     End Function

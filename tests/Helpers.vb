@@ -70,11 +70,13 @@ Public Module App
     ''' <summary>Clicks a menu item or a button of a form by its name.</summary>
     Public Sub Press(f As Object, name As String)
         Dim c As Object = Ctl(f, name)
+        ' Lets the form take back its input after a dialog closed, as a user waits for it to.
+        Application.DoEvents()
         If TypeOf c Is MenuItem Then CType(c, MenuItem).PerformClick() Else CType(c, Button).PerformClick()
     End Sub
 
     ''' <summary>Clicks the button of a dialog that shows the given text.</summary>
-    Public Sub Click(f As Control, text As String)
+    Public Sub Click(f As Form, text As String)
         For Each c As Control In All(f)
             If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = text Then
                 CType(c, Button).PerformClick()
@@ -82,7 +84,13 @@ Public Module App
             End If
         Next
         Unexpected &= "no button " & text & " on " & f.Text & "; "
-        f.Hide()
+        Dismiss(f)
+    End Sub
+
+    ''' <summary>Ends a dialog that had no fitting answer with its last button (Cancel or No).</summary>
+    Private Sub Dismiss(f As Form)
+        Dim last As Button = f.Controls.OfType(Of Button)().LastOrDefault(Function(b) b.Visible AndAlso b.Text <> "Help")
+        If last Is Nothing Then f.Close() Else last.PerformClick()
     End Sub
 
     Public Function All(c As Control) As List(Of Control)
@@ -113,6 +121,14 @@ Public Module App
         If CBool(G("AlreadyStarted")) Then d.DataLoad("", False) Else M("AllStart")
     End Sub
 
+    ''' <summary>Stores a sort and filter in the data file and loads it again, as a saved view is started.</summary>
+    Public Sub SetView(sort As String, filter As String)
+        DS().Sys.Rows(0)("SortString") = sort
+        DS().Sys.Rows(0)("FilterString") = filter
+        DS().DataSaveToDisk()
+        DS().DataLoad("", False)
+    End Sub
+
     ''' <summary>Trip: car, date start, date end, odometer start, odometer end[, locked].</summary>
     Public Function Trip(car As String, d0 As String, d1 As String, o0 As Double, o1 As Double, Optional locked As Boolean = False) As Object()
         Return {False, locked, car, d0, d1, o0, o1, "joe", "acme", "visit", "business", "~na~", "~na~", 0.0, 0.0}
@@ -134,6 +150,10 @@ Public Module App
         r("QRT") = M("Qrt", v(3)) : r("FinYear") = M("FinYear", r("QRT")) : r("Note") = "?"
         DS().T.Rows.Add(r)
         DS().T.AcceptChanges()
+        ' The pick lists hold the values of the saved rows, as the trip and purchase screens add them.
+        For Each k As Integer In {2, 3, 4, 0, 1, 5, 6}
+            M("TextPropertyAdd", r(CType(G("kText"), String())(k)).ToString, k)
+        Next
         Return r
     End Function
 
@@ -183,7 +203,7 @@ Public Module App
         Messages.Add(text)
         If Answers.Count = 0 Then
             Unexpected &= "unanswered: " & text & "; "
-            top.Hide()
+            top.BeginInvoke(New Action(Sub() Dismiss(top)))
             Return
         End If
         Dim a As Object = Answers.Dequeue()
@@ -193,7 +213,7 @@ Public Module App
                                            If TypeOf a Is String Then Click(top, CStr(a)) Else CType(a, Action(Of Form))(top)
                                        Catch ex As Exception
                                            Unexpected &= text & ": " & ex.Message & "; "
-                                           top.Hide()
+                                           Dismiss(top)
                                        End Try
                                    End Sub))
     End Sub
@@ -215,7 +235,7 @@ Public Module App
     Public Function FileAnswer(file As String) As Action(Of Form)
         Return Sub(f)
                    For Each c As Control In All(f)
-                       If c.GetType() Is GetType(ComboBox) Then
+                       If c.GetType() Is GetType(ComboBox) AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then
                            c.Text = file
                            Exit For
                        End If

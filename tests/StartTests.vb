@@ -18,6 +18,7 @@ Public Class StartTests
                  If File.Exists(data) Then File.Delete(data)
                  If Directory.Exists(backup) Then Directory.Delete(backup, True)
                  SetG("AlreadyStarted", False)
+                 DS().Ds.Clear()
                  Dim start As Form = CType(Activator.CreateInstance(Program.GetType("CarLogBookPro.frmStartUp")), Form)
                  For i As Integer = 1 To 10
                      Run(start, "Timer1_Tick", Nothing, EventArgs.Empty)
