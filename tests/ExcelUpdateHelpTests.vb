@@ -21,11 +21,7 @@ Public Class ExcelUpdateHelpTests
     End Sub
 
     Private Shared Sub CheckForUpdates(ParamArray answers() As Object)
-        OnUi(Sub()
-                 Dim main As Form = MainWindow()
-                 Press(main, "MenuUpdateCheck")
-                 main.Dispose()
-             End Sub, answers)
+        FromMain("MenuUpdateCheck", answers)
     End Sub
 
     <Fact>

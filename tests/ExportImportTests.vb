@@ -10,13 +10,6 @@ Public Class ExportImportTests
         SetView("ID DESC", "Car = 'abc 123'")
     End Sub
 
-    Private Shared Sub FromMain(name As String, ParamArray answers() As Object)
-        OnUi(Sub()
-                 Dim main As Form = MainWindow()
-                 Press(main, name)
-                 main.Dispose()
-             End Sub, answers)
-    End Sub
 
     Private Shared Function NewFile(ext As String) As String
         Return Path.Combine(Work, Guid.NewGuid().ToString("N") & ext)

@@ -226,6 +226,24 @@ Public Module App
         Return f
     End Function
 
+    ''' <summary>Presses a button or menu item of the main window, answering the dialogs in turn.</summary>
+    Public Sub FromMain(name As String, ParamArray answers() As Object)
+        OnUi(Sub()
+                 Dim main As Form = MainWindow()
+                 Press(main, name)
+                 main.Dispose()
+             End Sub, answers)
+    End Sub
+
+    ''' <summary>Selects the row of the main window's list that has the given ID.</summary>
+    Public Function SelectId(main As Form, id As Integer) As ListView
+        Dim list As ListView = CType(Ctl(main, "lvTrips"), ListView)
+        For Each it As ListViewItem In list.Items
+            it.Selected = (it.Text = id.ToString)
+        Next
+        Return list
+    End Function
+
     ''' <summary>The messages shown so far, joined.</summary>
     Public Function Said() As String
         Return String.Join(" | ", Messages)

@@ -8,11 +8,7 @@ Public Class PurchaseTests
     <Fact>
     Public Sub TheSharewareVersionRefusesPurchases()
         Fresh(Trip("abc 123", "2024/07/01", "2024/07/02", 1000, 1100))
-        OnUi(Sub()
-                 Dim main As Form = MainWindow()
-                 Press(main, "butPurchase")
-                 main.Dispose()
-             End Sub, "OK")
+        FromMain("butPurchase", "OK")
         Assert.Contains("Purchases are not available", Said())
         Assert.Equal(1, DS().T.Rows.Count)
     End Sub

@@ -13,10 +13,7 @@ Public Class RowTests
         Dim selected As String = ""
         OnUi(Sub()
                  Dim main As Form = MainWindow()
-                 Dim list As ListView = CType(Ctl(main, "lvTrips"), ListView)
-                 For Each it As ListViewItem In list.Items
-                     it.Selected = (it.Text = id.ToString)
-                 Next
+                 Dim list As ListView = SelectId(main, id)
                  Press(main, name)
                  If list.SelectedItems.Count > 0 Then selected = list.SelectedItems(0).Text
                  main.Dispose()

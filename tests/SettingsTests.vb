@@ -10,11 +10,7 @@ Public Class SettingsTests
     End Sub
 
     Private Shared Sub Settings(ParamArray answers() As Object)
-        OnUi(Sub()
-                 Dim main As Form = MainWindow()
-                 Press(main, "MenuToolsOptions")
-                 main.Dispose()
-             End Sub, answers)
+        FromMain("MenuToolsOptions", answers)
     End Sub
 
     Private Shared Function Values(code As String) As String
@@ -81,11 +77,7 @@ Public Class SettingsTests
     <Fact>
     Public Sub AboutTellsTheSharewareLicenceAndTheRecordCount()
         Data()
-        OnUi(Sub()
-                 Dim main As Form = MainWindow()
-                 Press(main, "MenuHelpAboutMe")
-                 main.Dispose()
-             End Sub, "OK")
+        FromMain("MenuHelpAboutMe", "OK")
         Assert.Contains("License: Shareware, Purchases not available", Said())
         Assert.Contains("Number of records: 3", Said())
         Assert.Contains("Version: 3.0", Said())

@@ -52,11 +52,7 @@ Public Class SortFilterTests
         Data()
         DS().Sys.Rows(0)("SortString") = "Car"
         View().Sort = "Car"
-        OnUi(Sub()
-                 Dim main As Form = MainWindow()
-                 Press(main, "butSort")
-                 main.Dispose()
-             End Sub, New Action(Of Form)(Sub(f) Press(f, "butDefault")), "Yes")
+        FromMain("butSort", New Action(Of Form)(Sub(f) Press(f, "butDefault")), "Yes")
         Assert.Equal("ID", DS().Sys.Rows(0)("SortString"))
         Assert.Equal("1,2,3,4", Ids())
     End Sub
@@ -95,11 +91,7 @@ Public Class SortFilterTests
         Assert.Equal("F&iltered by Car = 'abc 123' OR Car LIKE 'mno*' ", button)
         Assert.Equal("1,3,4", Ids())
 
-        OnUi(Sub()
-                 Dim main As Form = MainWindow()
-                 Press(main, "butFilter")
-                 main.Dispose()
-             End Sub, New Action(Of Form)(Sub(f) Press(f, "butOk")), "Yes")
+        FromMain("butFilter", New Action(Of Form)(Sub(f) Press(f, "butOk")), "Yes")
         Assert.Contains("Do not filter records?", Said())
         Assert.Equal("", View().RowFilter)
         Assert.Equal(4, View().Count)

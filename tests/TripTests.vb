@@ -12,24 +12,11 @@ Public Class TripTests
         CType(Ctl(f, "DateEnd"), DateTimePicker).Value = d1
     End Sub
 
-    ''' <summary>Runs a form of the main window, answering the dialogs in turn.</summary>
-    Private Shared Sub FromMain(button As String, ParamArray answers() As Object)
-        OnUi(Sub()
-                 Dim main As Form = MainWindow()
-                 Press(main, button)
-                 main.Dispose()
-             End Sub, answers)
-    End Sub
-
     ''' <summary>Selects a row of the main window's list by its ID and double-clicks it.</summary>
     Private Shared Sub Edit(id As Integer, ParamArray answers() As Object)
         OnUi(Sub()
                  Dim main As Form = MainWindow()
-                 Dim list As ListView = CType(Ctl(main, "lvTrips"), ListView)
-                 For Each it As ListViewItem In list.Items
-                     it.Selected = (it.Text = id.ToString)
-                 Next
-                 Run(main, "lvTrips_DoubleClick", list, EventArgs.Empty)
+                 Run(main, "lvTrips_DoubleClick", SelectId(main, id), EventArgs.Empty)
                  main.Dispose()
              End Sub, answers)
     End Sub

@@ -8,13 +8,6 @@ Public Class ViewFindNoteTests
               Buy("abc 123", "2024/07/05", "fuel", 40, 60))
     End Sub
 
-    Private Shared Sub FromMain(name As String, ParamArray answers() As Object)
-        OnUi(Sub()
-                 Dim main As Form = MainWindow()
-                 Press(main, name)
-                 main.Dispose()
-             End Sub, answers)
-    End Sub
 
     Private Shared Sub Choose(f As Form, name As String)
         Dim list As ListBox = CType(Ctl(f, "ListBox1"), ListBox)
