@@ -101,10 +101,11 @@ Module Module1
         ProtectedFiles = False
         sPath = sPath.Trim
         ' The system paths are built with "\"; Mono's dialogs give "/", so both are compared with "/".
-        ProtectedFiles = ProtectedFiles Or (sPath.Replace("\", "/") = gFileLog.Replace("\", "/"))
-        ProtectedFiles = ProtectedFiles Or (sPath.Replace("\", "/") = gFileData.Replace("\", "/"))
-        ProtectedFiles = ProtectedFiles Or (sPath.Replace("\", "/") = gFileHelp.Replace("\", "/"))
-        ProtectedFiles = ProtectedFiles Or (sPath.Replace("\", "/") = gFileTemp.Replace("\", "/"))
+        Dim sSlashed As String = sPath.Replace("\", "/")
+        ProtectedFiles = ProtectedFiles Or (sSlashed = gFileLog.Replace("\", "/"))
+        ProtectedFiles = ProtectedFiles Or (sSlashed = gFileData.Replace("\", "/"))
+        ProtectedFiles = ProtectedFiles Or (sSlashed = gFileHelp.Replace("\", "/"))
+        ProtectedFiles = ProtectedFiles Or (sSlashed = gFileTemp.Replace("\", "/"))
         If ProtectedFiles Then MyCore.Notify("ProtectedFiles", sPath & " is used by the system please choose another file")
         Return ProtectedFiles
     End Function

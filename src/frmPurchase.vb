@@ -60,10 +60,11 @@ Public Class frmPurchase
 			EditRow("Marker") = True
 			EditRow("Purchase") = True
 			EditRow("Car") = Me.Car.Text
-			EditRow("DateStart") = DateRead(Me.DateStart)
-			EditRow("DateEnd") = DateRead(Me.DateStart)
-			EditRow("QRT") = Qrt(DateRead(Me.DateStart))
-			EditRow("FinYear") = FinYear(Qrt(DateRead(Me.DateStart)))
+			Dim sDate As String = DateRead(Me.DateStart)
+			EditRow("DateStart") = sDate
+			EditRow("DateEnd") = sDate
+			EditRow("QRT") = Qrt(sDate)
+			EditRow("FinYear") = FinYear(Qrt(sDate))
 			EditRow("OdoStart") = 0
 			EditRow("OdoEnd") = 0
 			EditRow("Traveled") = 0

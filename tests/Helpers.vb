@@ -129,7 +129,7 @@ Public Module App
         DS().DataLoad("", False)
     End Sub
 
-    ''' <summary>Trip: car, date start, date end, odometer start, odometer end[, locked].</summary>
+    ''' <summary>Trip: car, date start, date end, odometer start, odometer end[, locked]; equal readings make a marker.</summary>
     Public Function Trip(car As String, d0 As String, d1 As String, o0 As Double, o1 As Double, Optional locked As Boolean = False) As Object()
         Return {False, locked, car, d0, d1, o0, o1, "joe", "acme", "visit", "business", "~na~", "~na~", 0.0, 0.0}
     End Function
@@ -142,7 +142,7 @@ Public Module App
     Public Function AddRow(v As Object()) As DataRow
         Dim r As DataRow = DS().T.NewRow()
         r("ID") = M("GetTripsID")
-        r("Purchase") = v(0) : r("Marker") = v(0) Or (CDbl(v(6)) = CDbl(v(5)) And Not v(0))
+        r("Purchase") = v(0) : r("Marker") = v(0) OrElse CDbl(v(6)) = CDbl(v(5))
         r("Locked") = v(1) : r("Car") = v(2) : r("DateStart") = v(3) : r("DateEnd") = v(4)
         r("OdoStart") = v(5) : r("OdoEnd") = v(6) : r("Traveled") = CDbl(v(6)) - CDbl(v(5))
         r("Driver") = v(7) : r("Client") = v(8) : r("Reason") = v(9) : r("Type") = v(10)
