@@ -207,6 +207,8 @@ Public Class DefPrint
     ''' </summary>
     Public Sub BlankForm()
         Clear()
+        mainHeading = "Blank Form"
+        subHeading = ""
         q.BoldFont = True
         q.Text = "Car:_____________________________________ Page ___ Of ___"
         Add()

@@ -454,14 +454,31 @@ Module Module1
                 PreView.WindowState = FormWindowState.Maximized
 
                 'Mono's preview gives its print button no action and keeps its own controller on the
-                'document; the button prints the document to the printer as .NET's does
+                'document; the button prints the pages as the preview draws them to the printer, as
+                '.NET's does (Mono's printer measures and places text otherwise). Mono's preview draws every page on
+                'portrait paper, so a landscape page gets the paper turned
                 For Each bar As Control In PreView.Controls
-                    If TypeOf bar Is ToolBar Then AddHandler CType(bar, ToolBar).ButtonClick,
+                    If TypeOf bar Is ToolBar Then
+                        AddHandler CType(bar, ToolBar).ButtonClick,
                         Sub(s, e)
                             If e.Button IsNot CType(s, ToolBar).Buttons(0) Then Return
-                            xDoc.PrintController = New StandardPrintController()
+                            Dim drawn As New PreviewPrintController()
+                            xDoc.PrintController = drawn
                             xDoc.Print()
+                            Dim pages() As PreviewPageInfo = drawn.GetPreviewPageInfo()
+                            Dim paper As New PrintDocument With {.PrinterSettings = xDoc.PrinterSettings, .DefaultPageSettings = xDoc.DefaultPageSettings, .PrintController = New StandardPrintController()}
+                            Dim n As Integer = 0
+                            AddHandler paper.PrintPage, Sub(p, pe)
+                                                            pe.Graphics.DrawImage(pages(n).Image, pe.PageBounds)
+                                                            n += 1
+                                                            pe.HasMorePages = n < pages.Length
+                                                        End Sub
+                            paper.Print()
                         End Sub
+                        With xDoc.DefaultPageSettings
+                            If .Landscape Then .PaperSize = New PaperSize(.PaperSize.PaperName, .PaperSize.Height, .PaperSize.Width) : .Landscape = False
+                        End With
+                    End If
                 Next
 
                 'Show the PreView as a Dialog Box

@@ -154,8 +154,9 @@ Module ModuleOffice
             ' The writer below overwrites the chosen file, so protected files are rejected before
             ' it is opened.
             If ProtectedFiles(t) Then Exit Sub
-            Dim sw As New StreamWriter(t, False)
+            Dim sw As StreamWriter = Nothing
             Try
+                sw = New StreamWriter(t, False)
 
                 Dim i, j As Integer
                 Dim s As String
@@ -186,7 +187,7 @@ Module ModuleOffice
             Catch ex As Exception
                 MyCore.NotifyError("ExportToExcel", "Creating Excel spreadsheet error: " & ex.Message)
             Finally
-                sw.Close()
+                If sw IsNot Nothing Then sw.Close()
                 Ms.Ready()
             End Try
 

@@ -86,9 +86,9 @@ Public Class MyCore
             ' True. If an exception occurs, it returns False.
             Ask = (MessageBox.Show(m, AppName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No)
             If Ask Then
-                WriteToLog(sender, "Ask", UserResponse & "Yes")
-            Else
                 WriteToLog(sender, "Ask", UserResponse & "No")
+            Else
+                WriteToLog(sender, "Ask", UserResponse & "Yes")
             End If
         Catch ex As Exception
 

@@ -147,7 +147,8 @@ Public Class frmFilter
 
         If Ask("frmFilter.butDeselectAll", "Deselect all") Then Exit Sub
 
-        For Each it In ListViewSelected.Items
+        ' A copy of the list is walked, as an item is removed from the list on each pass.
+        For Each it In New ArrayList(ListViewSelected.Items)
             ListViewSelected.Items.Remove(it)
         Next
 
@@ -198,8 +199,6 @@ Public Class frmFilter
         Dim s1 As String
         Dim s2 As String = ""
 
-        myDS.Sys.Rows(0).Item("FilterString") = ""
-
         For n = 0 To ListViewSelected.Items.Count - 1
 
             s1 = ListViewSelected.Items(n).SubItems(1).Text
@@ -239,9 +238,11 @@ Public Class frmFilter
         If ListViewAvailable.Items.Count = 0 Then Exit Sub
 
         itold = ListViewAvailable.SelectedItems(0)
-        ' A ListViewItem can belong to only one ListView, so a clone is added. Its Tag and text
-        ' are carried over, and the same column may be selected more than once.
-        itnew = itold.Clone
+        ' A ListViewItem can belong to only one ListView, so a copy is added. Its Tag and text
+        ' are carried over, and the same column may be selected more than once. The copy is made
+        ' anew: Mono's Clone leaves its value tied to the original's row, where it is drawn.
+        itnew = New ListViewItem(New String() {itold.Text, itold.SubItems(1).Text})
+        itnew.Tag = itold.Tag
         ' Mono raises SelectedIndexChanged inside Add for a selected clone, before the list can
         ' scroll to it; the clone is selected below once it is in the list.
         itnew.Selected = False

@@ -28,6 +28,9 @@ Partial Public Class frmFilterValue
     Handles MyBase.Load
 
         AllStart()
+        ' Mono takes the caption off the height of a dialog without a control box, which cuts off
+        ' its buttons; the dialog is made tall enough for them again.
+        ClientSize = New Size(ClientSize.Width, butOK.Bottom + 1)
         LoadListBox()
         Label1.Text = "Enter value or double click listbox to select"
         ' Keep the original merge string so Cancel can restore the filter with ValuesSet.

@@ -57,8 +57,7 @@ Public Class frmFind
 						vT1(i) = vT(i).Item(ListBoxCol.Text).ToString
 					Case "System.Double"
 						vT2(i) = String.Format("{0:000000000000000}", vT(i).Item(sCol))
-						' Doubles are listed rounded to whole numbers, so 12.6 shows as 13.
-						vT1(i) = String.Format("{0:0}", vT(i).Item(sCol))
+						vT1(i) = vT(i).Item(sCol).ToString
 					Case Else
 						vT2(i) = vT(i).Item(sCol).ToString
 						vT1(i) = vT(i).Item(sCol).ToString

@@ -106,12 +106,13 @@ Public Class frmMain
                 ScreenUpdate()
                 Return
             End If
-            If IsNothing(NowRow) Then
+            ' A row deleted since it was selected has left the table, and the first item is selected.
+            If IsNothing(NowRow) OrElse NowRow.RowState = DataRowState.Detached Then
                 lvTrips.Items.Item(0).Selected = True
             Else
                 For i = 0 To vT.Count - 1
                     If CInt(vT.Item(i)(0)) = CInt(NowRow(0)) Then
-                        If lvTrips.SelectedItems.Count > 0 And i = CInt(lvTrips.SelectedItems.Item(0).Text) Then
+                        If lvTrips.SelectedItems.Count > 0 And i = lvTrips.SelectedItems.Item(0).Index Then
                             Exit For
                         Else
                             lvTrips.Items.Item(i).Selected = True
@@ -804,8 +805,8 @@ Public Class frmMain
                 End If
                 ' The test runs after drawing, so the last line on a page can reach up to one line
                 ' past the limit. When the queue empties, gPrintFirstTime is reset for the next
-                ' job.
-                If CInt(MyTop) >= MyMaxLine Then
+                ' job, also when the last line fills the page.
+                If CInt(MyTop) >= MyMaxLine AndAlso gPrint.QueCount > 0 Then
                     e.HasMorePages = True
                     gPrintFirstTime = False
                     Exit Sub
@@ -882,6 +883,33 @@ Public Class frmMain
         EditItem()
     End Sub
 
+    Private Sub lvTrips_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvTrips.VisibleChanged
+        ' Mono leaves the column headings blank when the hidden list is shown again; setting the
+        ' heading style anew draws them.
+        lvTrips.HeaderStyle = ColumnHeaderStyle.None
+        lvTrips.HeaderStyle = ColumnHeaderStyle.Clickable
+    End Sub
+
+    Private Sub lvTrips_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvTrips.EnabledChanged
+        ' Mono disables this window while a dialog is open and then draws each row's ID in the faint
+        ' ControlLight colour, so the list draws its ID column itself until it is enabled again.
+        lvTrips.OwnerDraw = Not lvTrips.Enabled
+    End Sub
+
+    Private Sub lvTrips_DrawColumnHeader(ByVal sender As Object, ByVal e As DrawListViewColumnHeaderEventArgs) Handles lvTrips.DrawColumnHeader
+        e.DrawDefault = True
+    End Sub
+
+    Private Sub lvTrips_DrawSubItem(ByVal sender As Object, ByVal e As DrawListViewSubItemEventArgs) Handles lvTrips.DrawSubItem
+        e.DrawDefault = e.ColumnIndex > 0
+        If e.DrawDefault Then Return
+        e.DrawBackground()
+        ImageList2.Draw(e.Graphics, e.Item.GetBounds(ItemBoundsPortion.Icon).Location, e.Item.ImageIndex)
+        Using b As New SolidBrush(e.Item.ForeColor), f As New StringFormat With {.LineAlignment = StringAlignment.Center}
+            e.Graphics.DrawString(e.Item.Text, e.Item.Font, b, e.Item.GetBounds(ItemBoundsPortion.Label), f)
+        End Using
+    End Sub
+
     Private Sub MenuFilePrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuFilePrint.Click
         lvTrips.Visible = False
         Dim myForm As New frmPrintView()
@@ -926,7 +954,7 @@ Public Class frmMain
     Private Sub MenuUpgrade_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuUpgrade.Click
         Dim myMess As String
         myMess = "To upgrade Car Logbook data file"
-        myMess = myMess & vbCrLf & "Import it or its back up file A0.xml, A1.xml,  A2.xml ..."
+        myMess = myMess & vbCrLf & "Import it or its back up file X0.xml, X1.xml,  X2.xml ..."
         myMess = myMess & vbCrLf & vbCrLf & "Do you wish to IMPORT Car Logbook data file?"
         If Ask("MenuUpgrade", myMess) Then Exit Sub
         ' This reuses the import menu, which asks its own confirmation, so the user answers two

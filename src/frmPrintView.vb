@@ -657,8 +657,8 @@ Public Class frmPrintView
                 End If
 
                 ' The bound is checked after drawing, so the record that crosses it is printed on
-                ' this page and not repeated.
-                If CInt(yPos) >= topMargin Then
+                ' this page and not repeated. A last record that fills the page ends the job.
+                If CInt(yPos) >= topMargin AndAlso gPrint.QueCount > 0 Then
                     ' for more than 1 page
                     e.HasMorePages = True
                     gPrintFirstTime = False

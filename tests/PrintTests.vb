@@ -1,3 +1,5 @@
+Imports System.Drawing.Printing
+
 ''' <summary>Jobs 14 to 17: the reports that DefPrint queues for the print page handlers of the forms.</summary>
 Public Class PrintTests
 
@@ -83,9 +85,42 @@ Public Class PrintTests
         Assert.Contains("Cars                                     2", l)
     End Sub
 
+    ''' <summary>The number of pages a print of the document gives.</summary>
+    Private Shared Function Pages(doc As PrintDocument) As Integer
+        Dim preview As New PreviewPrintController()
+        doc.PrintController = preview
+        doc.Print()
+        Return preview.GetPreviewPageInfo().Length
+    End Function
+
+    <Fact>
+    Public Sub AViewPrintsTheSamePagesAgainAlsoWhenItsLastLineFillsThePage()
+        Data()
+        SetG("gPrintFirstTime", True)
+        Dim counts As New List(Of String)
+        OnUi(Sub() CType(Activator.CreateInstance(Program.GetType("CarLogBookPro.frmPrintView")), Form).ShowDialog(),
+             New Action(Of Form)(Sub(f)
+                                     Run(f, "ViewPrintLoad")
+                                     Dim doc As PrintDocument = CType(Ctl(f, "myListing"), PrintDocument)
+                                     ' Page heights a few units apart, so that one of them ends just on the last line.
+                                     For h As Integer = 400 To 800 Step 4
+                                         doc.DefaultPageSettings.PaperSize = New PaperSize("test", 600, h)
+                                         counts.Add(Pages(doc) & "," & Pages(doc))
+                                     Next
+                                     f.Close()
+                                 End Sub))
+        Assert.Equal("2,2", counts.First())
+        Assert.Equal("1,1", counts.Last())
+        Assert.All(counts, Sub(c) Assert.True(c = "1,1" OrElse c = "2,2", c))
+    End Sub
+
     <Fact>
     Public Sub TheBlankFormHasRowsForTripsAndPurchases()
+        Data()
+        Printer().ReportByCar()
         Printer().BlankForm()
+        Assert.Equal("Blank Form", G("mainHeading"))
+        Assert.Equal("", G("subHeading"))
         Dim l As List(Of String) = Lines()
         Assert.Equal("*Car:_____________________________________ Page ___ Of ___", l(0))
         Assert.Equal("*Trips/markers", l(1))

@@ -1,3 +1,5 @@
+Imports System.IO
+
 ''' <summary>Jobs 6 to 8: deleting, locking and unlocking rows from the main window.</summary>
 Public Class RowTests
 
@@ -62,7 +64,9 @@ Public Class RowTests
         Data()
         Act(1, "MenuDelete", "Yes", "No")
         Assert.Equal(4, DS().T.Rows.Count)
-        Act(1, "MenuDelete", "Yes", "Yes")
+        Assert.EndsWith("[User reply] No", File.ReadAllText(CStr(G("gFileLog"))).TrimEnd())
+        Assert.Equal("4", Act(1, "MenuDelete", "Yes", "Yes"))
         Assert.Equal("4L", Locks())
+        Assert.Equal(4, CInt(CType(G("NowRow"), DataRow)("ID")))
     End Sub
 End Class

@@ -28,11 +28,13 @@ Public Class SortFilterTests
     <Fact>
     Public Sub ASortByCarDescendingThenIdIsStoredAndShown()
         Data()
-        Dim button As String = ""
+        Dim button As String = "", selected As String = ""
         OnUi(Sub()
                  Dim main As Form = MainWindow()
+                 Dim list As ListView = SelectId(main, 1)
                  Press(main, "butSort")
                  button = CType(Ctl(main, "butSort"), Button).Text
+                 selected = list.SelectedItems(0).Text
                  main.Dispose()
              End Sub, New Action(Of Form)(Sub(f)
                                               Pick(f, "ListViewAvailable", "Car")
@@ -45,6 +47,7 @@ Public Class SortFilterTests
         Assert.Equal("Car DESC, ID", View().Sort)
         Assert.Equal("&Sorted by Car DESC, ID", button)
         Assert.Equal("2,4,1,3", Ids())
+        Assert.Equal("1", selected)
     End Sub
 
     <Fact>
@@ -91,7 +94,18 @@ Public Class SortFilterTests
         Assert.Equal("F&iltered by Car = 'abc 123' OR Car LIKE 'mno*' ", button)
         Assert.Equal("1,3,4", Ids())
 
-        FromMain("butFilter", New Action(Of Form)(Sub(f) Press(f, "butOk")), "Yes")
+        Dim kept As String = "", left As Integer = -1
+        FromMain("butFilter", New Action(Of Form)(Sub(f)
+                                                      Press(f, "butOk")
+                                                      kept = CStr(DS().Sys.Rows(0)("FilterString"))
+                                                      Pick(f, "ListViewAvailable", "Car")
+                                                      Pick(f, "ListViewAvailable", "ID")
+                                                      Press(f, "butDeselectAll")
+                                                      left = CType(Ctl(f, "ListViewSelected"), ListView).Items.Count
+                                                      Press(f, "butOk")
+                                                  End Sub), "No", "Yes", "Yes")
+        Assert.Equal("Car = 'abc 123' OR Car LIKE 'mno*' ", kept)
+        Assert.Equal(0, left)
         Assert.Contains("Do not filter records?", Said())
         Assert.Equal("", View().RowFilter)
         Assert.Equal(4, View().Count)

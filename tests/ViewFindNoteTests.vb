@@ -5,7 +5,7 @@ Public Class ViewFindNoteTests
         Fresh(Trip("abc 123", "2024/07/01", "2024/07/02", 1000, 1100),
               Trip("xyz 789", "2024/07/03", "2024/07/04", 500, 600),
               Trip("abc 123", "2024/07/05", "2024/07/06", 1050, 1300),
-              Buy("abc 123", "2024/07/05", "fuel", 40, 60))
+              Buy("abc 123", "2024/07/05", "fuel", 40, 72.5))
     End Sub
 
 
@@ -49,13 +49,13 @@ Public Class ViewFindNoteTests
                  selected = CType(Ctl(main, "lvTrips"), ListView).SelectedItems(0).Text
                  main.Dispose()
              End Sub, New Action(Of Form)(Sub(f)
-                                              CType(Ctl(f, "ListBoxCol"), ListBox).SelectedItem = "Car"
-                                              CType(Ctl(f, "ListBoxValues"), ListBox).SelectedItem = "xyz 789"
+                                              CType(Ctl(f, "ListBoxCol"), ListBox).SelectedItem = "Cost"
+                                              CType(Ctl(f, "ListBoxValues"), ListBox).SelectedItem = "72.5"
                                               Press(f, "butOk")
                                           End Sub))
-        Assert.Equal("2", selected)
-        Assert.Equal(2, CInt(CType(G("NowRow"), DataRow)("ID")))
-        Assert.Equal("Car", G("FindCol"))
+        Assert.Equal("4", selected)
+        Assert.Equal(4, CInt(CType(G("NowRow"), DataRow)("ID")))
+        Assert.Equal("Cost", G("FindCol"))
     End Sub
 
     <Fact>
