@@ -185,7 +185,7 @@ Module ModuleOffice
                 ' the cursor is restored.
                 Exit Sub
             Catch ex As Exception
-                MyCore.NotifyError("ExportToExcel", "Creating Excel spreadsheet error: " & ex.Message)
+                MyCore.NotifyError("ExportToCSV", ex.Message)
             Finally
                 If sw IsNot Nothing Then sw.Close()
                 Ms.Ready()
