@@ -455,8 +455,7 @@ Module Module1
 
                 'Mono's preview gives its print button no action and keeps its own controller on the
                 'document; the button prints the pages as the preview draws them to the printer, as
-                '.NET's does (Mono's printer measures and places text otherwise). Mono's preview draws every page on
-                'portrait paper, so a landscape page gets the paper turned
+                '.NET's does (Mono's printer measures and places text otherwise)
                 For Each bar As Control In PreView.Controls
                     If TypeOf bar Is ToolBar Then
                         AddHandler CType(bar, ToolBar).ButtonClick,
@@ -466,18 +465,18 @@ Module Module1
                             xDoc.PrintController = drawn
                             xDoc.Print()
                             Dim pages() As PreviewPageInfo = drawn.GetPreviewPageInfo()
-                            Dim paper As New PrintDocument With {.PrinterSettings = xDoc.PrinterSettings, .DefaultPageSettings = xDoc.DefaultPageSettings, .PrintController = New StandardPrintController()}
+                            Dim paper As New PrintDocument With {.PrinterSettings = xDoc.PrinterSettings, .DefaultPageSettings = CType(xDoc.DefaultPageSettings.Clone(), PageSettings), .PrintController = New StandardPrintController()}
+                            TurnLandscapePaper(paper, New QueryPageSettingsEventArgs(paper.DefaultPageSettings))
                             Dim n As Integer = 0
                             AddHandler paper.PrintPage, Sub(p, pe)
-                                                            pe.Graphics.DrawImage(pages(n).Image, pe.PageBounds)
+                                                            pe.Graphics.DrawImage(pages(n).Image, New Rectangle(Point.Empty, pages(n).PhysicalSize))
                                                             n += 1
                                                             pe.HasMorePages = n < pages.Length
                                                         End Sub
                             paper.Print()
                         End Sub
-                        With xDoc.DefaultPageSettings
-                            If .Landscape Then .PaperSize = New PaperSize(.PaperSize.PaperName, .PaperSize.Height, .PaperSize.Width) : .Landscape = False
-                        End With
+                        RemoveHandler xDoc.QueryPageSettings, AddressOf TurnLandscapePaper
+                        AddHandler xDoc.QueryPageSettings, AddressOf TurnLandscapePaper
                     End If
                 Next
 
@@ -501,6 +500,15 @@ Module Module1
                         "error - " & ex.Message)
         End Try
 
+    End Sub
+    ''' <summary>
+    ''' Mono's preview draws every page on portrait paper, and Mono's printer turns only the first
+    ''' page of a landscape job, so a landscape page is given the paper turned.
+    ''' </summary>
+    Private Sub TurnLandscapePaper(ByVal sender As Object, ByVal e As QueryPageSettingsEventArgs)
+        With e.PageSettings
+            If .Landscape Then .PaperSize = New PaperSize(.PaperSize.PaperName, .PaperSize.Height, .PaperSize.Width) : .Landscape = False
+        End With
     End Sub
     Public Function FormatValue(ByVal m As Object) As String
         Return Format(Val(m), "#,##0.00")
