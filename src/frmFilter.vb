@@ -243,9 +243,6 @@ Public Class frmFilter
         ' anew: Mono's Clone leaves its value tied to the original's row, where it is drawn.
         itnew = New ListViewItem(New String() {itold.Text, itold.SubItems(1).Text})
         itnew.Tag = itold.Tag
-        ' Mono raises SelectedIndexChanged inside Add for a selected clone, before the list can
-        ' scroll to it; the clone is selected below once it is in the list.
-        itnew.Selected = False
 
         ListViewSelected.Items.Add(itnew)
 
