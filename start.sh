@@ -2,8 +2,9 @@
 # Starts Car Logbook Pro in a working folder (default: the current one), where it keeps its data
 # file, log and BackUp folder:  ./start.sh [folder]
 # It builds the program and the stand-ins in stubs/, brings up what the program needs (a display
-# with a window manager, CUPS with a PDF printer, the update server stand-in) and runs the program
-# under Mono with its own process name, so that a second copy finds the first.
+# with a window manager, CUPS with a PDF printer, the update server stand-in, the help viewer and
+# browser stand-in) and runs the program under Mono with its own process name, so that a second copy
+# finds the first.
 set -e
 ROOT="$(cd "$(dirname "$0")" && pwd)"
 mkdir -p "${1:-.}"
@@ -41,4 +42,5 @@ cd "$WORK"
 export MONO_IOMAP=all
 export http_proxy="http://127.0.0.1:$UPDATE_PORT"
 export MONO_HELP_VIEWER="$ROOT/stubs/HelpViewer/bin/Debug/net48/HelpViewer.exe"
+export BROWSER="mono $MONO_HELP_VIEWER"
 exec "$BIN/CarLogBookPro" "$BIN/CarLogBookPro.exe"

@@ -946,7 +946,7 @@ Public Class frmMain
 
     Private Sub MenuBuyNow_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuBuyNow.Click
         Try
-            System.Diagnostics.Process.Start("http://www.vendor.example/clp/clpOrder.htm")
+            OpenPage("http://www.vendor.example/clp/clpOrder.htm")
         Catch ex As Exception
         End Try
     End Sub
@@ -1005,7 +1005,7 @@ Public Class frmMain
                 Exit Sub
             End If
             Try
-                System.Diagnostics.Process.Start("http://www.vendor.example/clp/clpUpgrade.htm")
+                OpenPage("http://www.vendor.example/clp/clpUpgrade.htm")
             Catch ex As Exception
             End Try
         End If
@@ -1014,8 +1014,18 @@ Public Class frmMain
 
     Private Sub MenuHome_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuHome.Click
         Try
-            System.Diagnostics.Process.Start("http://www.vendor.example/clp/clpHome.htm")
+            OpenPage("http://www.vendor.example/clp/clpHome.htm")
         Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub OpenPage(ByVal url As String)
+        ' Mono's shell cannot open a page, so the desktop's opener is handed it then, as .NET's shell
+        ' hands it to the browser. The callers swallow a failure of either.
+        Try
+            System.Diagnostics.Process.Start(url)
+        Catch ex As Exception
+            System.Diagnostics.Process.Start("xdg-open", url)
         End Try
     End Sub
 

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Threading
 
-''' <summary>Jobs 19, 24 and 25, through the stand-ins in stubs/ that the start command brings up.</summary>
+''' <summary>Jobs 19, 24, 25 and 27, through the stand-ins in stubs/ that the start command brings up.</summary>
 Public Class ExcelUpdateHelpTests
 
     <Fact>
@@ -20,6 +20,24 @@ Public Class ExcelUpdateHelpTests
         Assert.Equal("ok" & vbTab & "Ok", comments.Last())
     End Sub
 
+    Private Shared ReadOnly Viewer As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "HelpViewer.exe")
+    Private Shared ReadOnly Record As String = Path.Combine(Work, "Help Viewer.txt")
+
+    ''' <summary>Has the desktop's opener hand pages to the viewer stand-in, as the start command does.</summary>
+    Private Shared Sub UseBrowser()
+        Environment.SetEnvironmentVariable("BROWSER", "mono " & Viewer)
+        If File.Exists(Record) Then File.Delete(Record)
+    End Sub
+
+    ''' <summary>What the viewer stand-in recorded, once it holds the given text or ten seconds have passed.</summary>
+    Private Shared Function Viewed(text As String) As String
+        For i As Integer = 1 To 40
+            If File.Exists(Record) AndAlso File.ReadAllText(Record).Contains(text) Then Exit For
+            Thread.Sleep(250)
+        Next
+        Return If(File.Exists(Record), File.ReadAllText(Record), "")
+    End Function
+
     Private Shared Sub CheckForUpdates(ParamArray answers() As Object)
         FromMain("MenuUpdateCheck", answers)
     End Sub
@@ -33,8 +51,10 @@ Public Class ExcelUpdateHelpTests
         Dim server As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "UpdateServer.exe") & """ 8732 """ & version & """") With {.UseShellExecute = False})
         Try
             Thread.Sleep(1500)
-            CheckForUpdates("Yes", "No")
+            UseBrowser()
+            CheckForUpdates("Yes", "Yes")
             Assert.Contains("is at version 3.0 do you wish to upgrade to version 3.1?", Said())
+            Assert.Contains("http://www.vendor.example/clp/clpUpgrade.htm", Viewed("clpUpgrade"))
             File.WriteAllText(version, "3.0" & vbLf)
             CheckForUpdates("Yes", "OK")
             Assert.Contains("Car Logbook Pro is at the latest version", Said())
@@ -50,23 +70,28 @@ Public Class ExcelUpdateHelpTests
     Public Sub HelpOpensTheHelpFileInTheViewerOrSaysItIsMissing()
         Fresh()
         Dim help As String = CStr(G("gFileHelp")).Replace("\", "/")
-        Dim record As String = Path.Combine(Work, "Help Viewer.txt")
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Car Logbook Pro Help.htm"), help, True)
-        If File.Exists(record) Then File.Delete(record)
-        Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "HelpViewer.exe"))
+        If File.Exists(Record) Then File.Delete(Record)
+        Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", Viewer)
         Dim openHelp As Action = Sub()
                                  Dim main As Form = MainWindow()
                                  Press(main, "MenuHelpContent")
                                  main.Dispose()
                              End Sub
         OnUi(openHelp)
-        For i As Integer = 1 To 40
-            If File.Exists(record) Then Exit For
-            Thread.Sleep(250)
-        Next
-        Assert.Contains("Car Logbook Pro Help.htm", File.ReadAllText(record))
+        Assert.Contains("Car Logbook Pro Help.htm", Viewed("Help.htm"))
         File.Delete(help)
         OnUi(openHelp, "OK")
         Assert.Contains("Help not available can't find", Said())
+    End Sub
+
+    <Fact>
+    Public Sub MyHomeAndBuyMeNowOpenTheirPagesInTheBrowser()
+        Fresh()
+        UseBrowser()
+        FromMain("MenuHome")
+        Assert.Contains("http://www.vendor.example/clp/clpHome.htm", Viewed("clpHome"))
+        FromMain("MenuBuyNow")
+        Assert.Contains("http://www.vendor.example/clp/clpOrder.htm", Viewed("clpOrder"))
     End Sub
 End Class
