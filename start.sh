@@ -25,7 +25,8 @@ mkdir -p /etc/mono/registry/ClassesRoot/excel.application 2>/dev/null || true
 
 if [ -z "$DISPLAY" ]; then
   export DISPLAY=:99
-  pgrep -x Xvfb > /dev/null || { Xvfb :99 -screen 0 1280x1024x24 > /dev/null 2>&1 & sleep 2; }
+  [ -e /tmp/.X11-unix/X99 ] ||
+    { Xvfb :99 -screen 0 1280x1024x24 > /dev/null 2>&1 & sleep 2; openbox > /dev/null 2>&1 & sleep 1; }
 fi
 pgrep -x openbox > /dev/null || { openbox > /dev/null 2>&1 & sleep 1; }
 
