@@ -504,7 +504,7 @@ Public Class DefPrint
         Ms.Wait()
         Clear()
         mainHeading = "Data Listing"
-        If vT.Count = 0 Then Exit Sub
+        If vT.Count = 0 Then Ms.Ready() : Exit Sub
         Dim n As Integer
         Dim i As Integer
         Dim c As DataRowView
@@ -522,7 +522,7 @@ Public Class DefPrint
         DVOrdered = Nothing
         s = s.TrimEnd(">")
         ' No selected columns means nothing is listed.
-        If s.Length = 0 Then Exit Sub
+        If s.Length = 0 Then Ms.Ready() : Exit Sub
         'TAG report with allignment type L,R 
         Dim FieldNames() As String = Split(s, ">")
         Dim nUBound As Integer = UBound(FieldNames)

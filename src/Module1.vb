@@ -26,8 +26,8 @@ Module Module1
     Public PurchaseEdit As Boolean
     Public NowRow As DataRow
     Public gPrintFirstTime As Boolean
-    Public Declare Function OpenIcon Lib "user32" (ByVal hwnd As Long) As Long
-    Public Declare Function SetForegroundWindow Lib "user32" (ByVal hwnd As Long) As Long
+    Public Declare Function OpenIcon Lib "user32" (ByVal hwnd As IntPtr) As Integer
+    Public Declare Function SetForegroundWindow Lib "user32" (ByVal hwnd As IntPtr) As Integer
     Public gbAutoNote As Boolean = True
     Public Const gcOk As String = "ok"
     Public MarkArrOld() As String = {"~naxas~", "~odometer value~", "~marker~", "~na~"}

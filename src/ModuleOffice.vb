@@ -42,6 +42,7 @@ Module ModuleOffice
                 MyCore.Notify("ExportToExcel", "Can't start Excel")
                 Return True
             Else
+                reg_key.Close()
                 ExcelNotInstalled = False
             End If
         Catch ex As Exception
@@ -171,10 +172,10 @@ Module ModuleOffice
                 For j = 0 To vT.Count - 1
                     s = ""
                     For i = 0 To vT.Table.Columns.Count - 1
-                        ' Only string columns are wrapped in quotes. Other types are written as
-                        ' they are.
+                        ' Only string columns are wrapped in quotes, with their own quotes doubled.
+                        ' Other types are written as they are.
                         If vT.Table.Columns(i).DataType.ToString = "System.String" Then
-                            s &= """"c & vT(j)(i) & ""","
+                            s &= """"c & vT(j)(i).ToString.Replace("""", """""") & ""","
                         Else
                             s &= vT(j)(i) & ","
                         End If

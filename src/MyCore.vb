@@ -36,17 +36,18 @@ Public Class MyCore
         NewMessage = NewMessage.Replace(ControlChars.Lf, " ")
 
 
-        ' The writer is opened outside the Try, so a failure to open the log goes to the caller.
-        ' The public prompt methods catch it.
-        Dim sw As StreamWriter = New StreamWriter(gFileLog, True)
+        ' A log that cannot be opened is passed over, so the messages and questions that are
+        ' logged are still shown.
+        Dim sw As StreamWriter = Nothing
 
         Try
+            sw = New StreamWriter(gFileLog, True)
             ' The "s" format gives a sortable timestamp such as [2024-01-31T14:05:09] at the start
             ' of every entry.
             sw.WriteLine(String.Format("[{0:s}]", Now()) & ".[" & sender.ToString & "]" & ".[" & mType & "] " & NewMessage)
         Catch
         Finally
-            sw.Close()
+            If sw IsNot Nothing Then sw.Close()
         End Try
 
 

@@ -418,7 +418,7 @@ Public Class DefData
             Try
                 TDefault()
             Catch ex2 As Exception
-                MyCore.NotifyError("DataLoad", "[DataLoad] Error " & vbCrLf & ex.Message & vbCrLf & _
+                MyCore.NotifyError("DataLoad", "[DataLoad] Error " & vbCrLf & ex2.Message & vbCrLf & _
                     "Failed to restart. Delete " & sPath & " and try again. Recover any data from " & _
                     "backup by importing")
                 QuitApp()

@@ -116,13 +116,15 @@ Partial Public Class frmFilterValue
                         String.Format("{0:000000000000000}", myDS.T.Rows(i)(MyFilter.FieldName))
                         ValueList(i) = myDS.T.Rows(i)(MyFilter.FieldName).ToString
                     Case "System.Double"
-                        ' The key 3.5 becomes "0000000000003.50", while the list shows "3.50".
+                        ' The key 3.125 becomes "0000000000003.125 3.125", while the list shows the
+                        ' value in full, "3.125", so that the filter matches it. The full value ends
+                        ' the key, so equal values sort together where 15 digits do not tell them apart.
                         sortList(i) = _
-                         String.Format("{0:0000000000000.00}", myDS.T.Rows(i)(MyFilter.FieldName))
+                         String.Format("{0:0000000000000.############### }{0:R}", myDS.T.Rows(i)(MyFilter.FieldName))
 
 
                         ValueList(i) = _
-                        String.Format("{0:0.00}", myDS.T.Rows(i)(MyFilter.FieldName))
+                        String.Format("{0:R}", myDS.T.Rows(i)(MyFilter.FieldName))
                         ItemType = 2
                     Case Else
                         sortList(i) = myDS.T.Rows(i)(MyFilter.FieldName).ToString
@@ -144,7 +146,7 @@ Partial Public Class frmFilterValue
                     LastOne = ValueList(i)
                 End If
             Next
-            If Not ListBoxValues.Items.Contains(LastOne) Then
+            If MaxI >= 0 AndAlso Not ListBoxValues.Items.Contains(LastOne) Then
                 ListBoxValues.Items.Add(LastOne)
             End If
         Catch ex As Exception

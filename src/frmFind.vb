@@ -56,7 +56,7 @@ Public Class frmFind
 						vT2(i) = String.Format("{0:000000000000000}", vT(i).Item(sCol))
 						vT1(i) = vT(i).Item(ListBoxCol.Text).ToString
 					Case "System.Double"
-						vT2(i) = String.Format("{0:000000000000000}", vT(i).Item(sCol))
+						vT2(i) = String.Format("{0:000000000000000.###############}", vT(i).Item(sCol))
 						vT1(i) = vT(i).Item(sCol).ToString
 					Case Else
 						vT2(i) = vT(i).Item(sCol).ToString

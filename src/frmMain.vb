@@ -706,6 +706,7 @@ Public Class frmMain
                     Ms.Ready()
                     lvTrips.Visible = True
                     lvTrips.Focus()
+                    myForm.Dispose()
                     Exit Sub
                 End If
             Next
@@ -809,6 +810,8 @@ Public Class frmMain
                 If CInt(MyTop) >= MyMaxLine AndAlso gPrint.QueCount > 0 Then
                     e.HasMorePages = True
                     gPrintFirstTime = False
+                    myHeadfont.Dispose()
+                    myDetlfont.Dispose()
                     Exit Sub
                 Else
                     e.HasMorePages = False
@@ -816,6 +819,8 @@ Public Class frmMain
                 End If
 
             End While
+            myHeadfont.Dispose()
+            myDetlfont.Dispose()
         Catch ex As Exception
             NotifyError("frmMain.myPrintPage", ex.Message)
         End Try

@@ -74,6 +74,11 @@ Public Class frmOptions
     ''' DialogResult.Cancel on the buttons and no path here skips SaveData.
     ''' </summary>
     Private Sub frmOptions_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        ' SaveData ends with Close, which can raise this event again while the form closes; the second
+        ' call returns at once.
+        Static bClosing As Boolean
+        If bClosing Then Return
+        bClosing = True
         SaveData()
     End Sub
 

@@ -673,6 +673,9 @@ Public Class frmPrintView
 
         Catch ex As Exception
             MyCore.NotifyError("frmMain.myPrintPage", ex.Message)
+        Finally
+            If printFont IsNot Nothing Then printFont.Dispose()
+            If printFontBold IsNot Nothing Then printFontBold.Dispose()
         End Try
     End Sub
 

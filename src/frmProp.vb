@@ -109,7 +109,7 @@ Public Class frmProp
                 If Not (Buffer Is Nothing) AndAlso Not Buffer = "" Then
                     Try
                         Buffer = CleanText(Buffer)
-                        If Buffer <> "" Then
+                        If (Buffer <> "") AndAlso ("~na~" <> Buffer.ToLower) Then
                             ComboImport.Items.Add(Buffer)
                         End If
                     Catch ex As Exception
@@ -340,6 +340,8 @@ Public Class frmProp
 
             ' With no logbook entries, only the stored list changes.
             If myDS.T.Rows.Count = 0 Then
+                showScreen()
+                Ms.Ready()
                 Exit Sub
             End If
 

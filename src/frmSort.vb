@@ -225,7 +225,7 @@ Public Class frmSort
             Me.Close()
 
         Catch x As Exception
-
+            NotifyError("frmSort.butOk", x.Message)
         End Try
     End Sub
 

@@ -18,12 +18,13 @@ Public Class ExportImportTests
     <Fact>
     Public Sub CsvHoldsTheCurrentViewWithStringsQuoted()
         Data()
+        Row(3)("Client") = "acme ""north"""
         Dim csv As String = NewFile(".csv")
         FromMain("MenuFileExportCSV", FileAnswer(csv))
         Dim lines() As String = File.ReadAllLines(csv)
         Assert.Equal(3, lines.Length)
         Assert.StartsWith("""ID"",""Locked"",""Marker"",""Purchase"",""Car"",""DateStart""", lines(0))
-        Assert.StartsWith("3,False,False,False,""abc 123"",""2024/07/05"",""2024/07/06"",1100,1300,200,""joe""", lines(1))
+        Assert.StartsWith("3,False,False,False,""abc 123"",""2024/07/05"",""2024/07/06"",1100,1300,200,""joe"",""acme """"north"""""",", lines(1))
         Assert.StartsWith("1,", lines(2))
         FromMain("MenuFileExportCSV", FileAnswer(Path.Combine(Work, "missing", "x.csv")), "OK")
         Assert.Contains("Could not find a part of the path", Said())

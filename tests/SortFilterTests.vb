@@ -112,6 +112,28 @@ Public Class SortFilterTests
     End Sub
 
     <Fact>
+    Public Sub ADistancePickedFromTheListFiltersItsRowWhateverItsDecimals()
+        Fresh(Trip("abc 123", "2024/07/01", "2024/07/02", 1100.1, 1300.3),
+              Trip("xyz 789", "2024/07/03", "2024/07/04", 300, 500.2))
+        Dim values As String = ""
+        FromMain("butFilter",
+                 New Action(Of Form)(Sub(f)
+                                         Pick(f, "ListViewAvailable", "Traveled")
+                                         Pick(f, "ListViewSelected", "Traveled")
+                                         Press(f, "butOk")
+                                     End Sub),
+                 New Action(Of Form)(Sub(v)
+                                         Dim list As ListBox = CType(Ctl(v, "ListBoxValues"), ListBox)
+                                         values = String.Join(",", list.Items.Cast(Of String))
+                                         list.SelectedItem = "200.20000000000005"
+                                         Run(v, "ListBoxValues_DoubleClick", list, EventArgs.Empty)
+                                         Press(v, "butOK")
+                                     End Sub), "Yes")
+        Assert.Equal("200.2,200.20000000000005", values)
+        Assert.Equal("1", Ids())
+    End Sub
+
+    <Fact>
     Public Sub CancelRestoresTheEarlierCondition()
         Data()
         Dim filter As FilterInfo = CType(G("MyFilter"), FilterInfo)
