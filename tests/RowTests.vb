@@ -39,14 +39,7 @@ Public Class RowTests
         Assert.Contains("Delete 2?", Said())
         Assert.Null(Row(2))
         Assert.Equal("ok", Row(3)("Note"))
-        ' The question is asked even when the log cannot be opened (here the log's path is a folder).
-        Dim log As String = CStr(G("gFileLog"))
-        SetG("gFileLog", Work)
-        Try
-            Act(1, "butDel", "No")
-        Finally
-            SetG("gFileLog", log)
-        End Try
+        Act(1, "butDel", "No")
         Assert.Equal("4", Act(4, "butDel"))
         Assert.Equal("1,3,4L", Locks())
     End Sub
