@@ -349,7 +349,7 @@ Public Class DefData
 
                 myDS.Sys.Rows(0).Item("VersionSaved") = Application.ProductVersion
                 ' Stamping SchemaVersion 2 makes Upgrade skip this file on the next load.
-                myDS.Sys.Rows(0).Item("SchemaVersion") = 2
+                myDS.Sys.Rows(0).Item("SchemaVersion") = cSchemaVersion
                 myDS.Sys.Rows(0).Item("AutoNote") = gbAutoNote
                 DataUpdate()
                 myDS.Ds.WriteXml(gFileData)
@@ -433,7 +433,7 @@ Public Class DefData
         'Order of execution is very important: lists will be refrshed at end
 
         'Replace null values (not updated)
-        If CInt(myDS.Sys.Rows(0).Item("SchemaVersion")) = 2 Then Exit Sub
+        If CInt(myDS.Sys.Rows(0).Item("SchemaVersion")) = cSchemaVersion Then Exit Sub
         ' Nulls must be replaced first so the empty-text checks in UpgradeTable see "" and not
         ' DBNull.
         CheckDataForNulls()
@@ -552,7 +552,7 @@ Public Class DefData
         If dt.Rows.Count = 0 Then
             r = dt.NewRow
             r.Item("SystemName") = MyName
-            r.Item("SchemaVersion") = 2
+            r.Item("SchemaVersion") = cSchemaVersion
             r.Item("VersionCreated") = Application.ProductVersion
             r.Item("VersionSaved") = ""
             ' A new file sorts by ID, has no filter and has AutoNote on.

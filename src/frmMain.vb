@@ -452,7 +452,7 @@ Public Class frmMain
         'Print one row
         If vT.Count = 0 Then Return
 
-        mReportType = 0
+        mReportType = cReportRow
         PrintToPrinter(myListing)
     End Sub
 
@@ -685,7 +685,7 @@ Public Class frmMain
     Private Sub MenuFilePrintBlank_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuFilePrintBlank.Click
         'Blank report
         lvTrips.Visible = False
-        mReportType = 1
+        mReportType = cReportBlankForm
         PrintToPrinter(myListing)
         lvTrips.Visible = True
         lvTrips.Focus()
@@ -721,7 +721,7 @@ Public Class frmMain
     Private Sub MenuFileReport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuFileReport.Click
         'Car report
         lvTrips.Visible = False
-        mReportType = 2
+        mReportType = cReportByCar
         PrintToPrinter(myListing)
         lvTrips.Visible = True
         lvTrips.Focus()
@@ -750,9 +750,8 @@ Public Class frmMain
             ' once by the chosen report, and later pages keep draining it.
             If gPrintFirstTime Then
                 gPrintPageNumber = 0
-                ' mReportType must be one of the three cReport constants. The print callers assign
-                ' the literals 0, 1 and 2, which must stay equal to them. Any other value queues
-                ' nothing new.
+                ' mReportType is one of the three cReport constants; any other value queues nothing
+                ' new.
                 Select Case mReportType
                     Case cReportRow
                         gPrint.ReportOneRow(NowRow)
@@ -1003,10 +1002,10 @@ Public Class frmMain
             NotifyError("butUpdates", "Error reading update file and please try again")
             Exit Sub
         End Try
-        If myVerCurrent <= Val("3.0") Then
+        If myVerCurrent <= Val(gcVersion) Then
             Notify("butUpdates", MyName & " is at the latest version")
         Else
-            If Ask("butUpdates", MyName & " is at version 3.0 do you wish to upgrade to version " & myVerCurrent.ToString & "?") Then
+            If Ask("butUpdates", MyName & " is at version " & gcVersion & " do you wish to upgrade to version " & myVerCurrent.ToString & "?") Then
                 Exit Sub
             End If
             Try
@@ -1044,11 +1043,11 @@ Public Class frmMain
         Dim myReason As String = "volume testing"
         Dim myType As String = "to test the speed"
         Dim myOdoStart As Integer
-        TextPropertyAdd(myCar, 2)
-        TextPropertyAdd(myDriver, 3)
-        TextPropertyAdd(myClient, 4)
-        TextPropertyAdd(myReason, 0)
-        TextPropertyAdd(myType, 1)
+        TextPropertyAdd(myCar, kCar)
+        TextPropertyAdd(myDriver, kDriver)
+        TextPropertyAdd(myClient, kClient)
+        TextPropertyAdd(myReason, kReason)
+        TextPropertyAdd(myType, kType)
         myOdoStart = 0
         ' Adds 2001 rows. Row i runs from odometer 200*i+100 to 200*i+200, so row 0 runs from 100
         ' to 200 with 100 traveled.

@@ -83,8 +83,7 @@ Public Class frmOptions
     End Sub
 
     ''' <summary>
-    ''' Callers set kSelected first. Codes by button: Reasons 0, Types 1, Cars 2, Drivers 3, Clients
-    ''' 4, Purchases 5, From 6.
+    ''' Callers set kSelected first.
     ''' </summary>
     Private Sub StartImportForm()
         Dim x As frmProp
@@ -98,22 +97,22 @@ Public Class frmOptions
 
     End Sub
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
-        kSelected = 0
+        kSelected = kReason
         StartImportForm()
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        kSelected = 1
+        kSelected = kType
         StartImportForm()
     End Sub
 
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
-        kSelected = 3
+        kSelected = kDriver
         StartImportForm()
     End Sub
 
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
-        kSelected = 2
+        kSelected = kCar
         StartImportForm()
     End Sub
 
@@ -137,17 +136,17 @@ Public Class frmOptions
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        kSelected = 4
+        kSelected = kClient
         StartImportForm()
     End Sub
 
     Private Sub butPurchases_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butPurchases.Click
-        kSelected = 5
+        kSelected = kPurchase
         StartImportForm()
     End Sub
 
     Private Sub butFrom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butFrom.Click
-        kSelected = 6
+        kSelected = kFrom
         StartImportForm()
     End Sub
 

@@ -113,13 +113,11 @@ Public Class frmTrip
 			' NowRow is read just below for its Note.
 			NowRow = EditRow
 
-			' The index per combo must match the one used by ComboPropertyLoad: Car 2, Driver 3,
-			' Client 4, Reason 0, Type 1.
-			ComboPropertyAdd(Me.Car, 2)
-			ComboPropertyAdd(Me.Driver, 3)
-			ComboPropertyAdd(Me.Client, 4)
-			ComboPropertyAdd(Me.Reason, 0)
-			ComboPropertyAdd(Me.Type, 1)
+			ComboPropertyAdd(Me.Car, kCar)
+			ComboPropertyAdd(Me.Driver, kDriver)
+			ComboPropertyAdd(Me.Client, kClient)
+			ComboPropertyAdd(Me.Reason, kReason)
+			ComboPropertyAdd(Me.Type, kType)
 
 			If gbAutoNote Then
 				NoteCreate(Me.Car.Text, False)
@@ -207,11 +205,11 @@ Public Class frmTrip
 				OdoEnd.Text = Format(EditRow("OdoEnd"), "0.00")
 				' Overwritten by ShowValues, which recomputes it from the odometer boxes.
 				lbltraveled.Text = EditRow("traveled").ToString
-				ComboPropertyLoad(Car, 2, EditRow("Car").ToString)
-				ComboPropertyLoad(Driver, 3, EditRow("Driver").ToString)
-				ComboPropertyLoad(Client, 4, EditRow("Client").ToString)
-				ComboPropertyLoad(Reason, 0, EditRow("Reason").ToString)
-				ComboPropertyLoad(Type, 1, EditRow("Type").ToString)
+				ComboPropertyLoad(Car, kCar, EditRow("Car").ToString)
+				ComboPropertyLoad(Driver, kDriver, EditRow("Driver").ToString)
+				ComboPropertyLoad(Client, kClient, EditRow("Client").ToString)
+				ComboPropertyLoad(Reason, kReason, EditRow("Reason").ToString)
+				ComboPropertyLoad(Type, kType, EditRow("Type").ToString)
 				' Must run after Locked and Marked are read so buttons, visibility and title match
 				' the row.
 				ShowValues()
@@ -486,11 +484,11 @@ Public Class frmTrip
 			Me.OdoStart.Text = "0"
 			Me.OdoEnd.Text = "0"
 			Me.lbltraveled.Text = "0"
-			ComboPropertyLoad(Me.Car, 2, "")
-			ComboPropertyLoad(Me.Driver, 3, "")
-			ComboPropertyLoad(Me.Client, 4, "")
-			ComboPropertyLoad(Me.Reason, 0, "")
-			ComboPropertyLoad(Me.Type, 1, "?")
+			ComboPropertyLoad(Me.Car, kCar, "")
+			ComboPropertyLoad(Me.Driver, kDriver, "")
+			ComboPropertyLoad(Me.Client, kClient, "")
+			ComboPropertyLoad(Me.Reason, kReason, "")
+			ComboPropertyLoad(Me.Type, kType, "?")
 			Me.Car.Text = "?"
 			Me.Driver.Text = "?"
 			Me.Client.Text = "?"
