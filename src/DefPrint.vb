@@ -124,7 +124,7 @@ Public Class DefPrint
                 Add()
             Next i
             ' Under Option Compare Text this ignores case.
-            If dr("Note").ToString <> "ok" Then
+            If dr("Note").ToString <> gcOk Then
                 q.Text = ""
                 Add()
                 q.Text = "Note legend"
@@ -433,7 +433,7 @@ Public Class DefPrint
                 n = 0
                 For Each dr In DV1
                     ' Under Option Compare Text this test ignores case, so "OK" also counts as ok.
-                    If dr("Note").ToString <> "ok" Then n = n + 1
+                    If dr("Note").ToString <> gcOk Then n = n + 1
                 Next dr
                 s = sCar
                 s = s & ">" & sFYear
@@ -472,7 +472,7 @@ Public Class DefPrint
                 sTravelSum = 0.0#
                 n = 0
                 For Each dr In DV1
-                    If dr("Note").ToString <> "ok" Then n = n + 1
+                    If dr("Note").ToString <> gcOk Then n = n + 1
                 Next dr
 
                 s = sCar
@@ -609,7 +609,7 @@ Public Class DefPrint
             'Warning for not oks 
             n = 0
             For i = 0 To vT.Count - 1
-                If vT(i)("Note").ToString <> "ok" Then n = n + 1
+                If vT(i)("Note").ToString <> gcOk Then n = n + 1
             Next i
             If n <> 0 Then
                 q.BoldFont = True
@@ -718,7 +718,7 @@ Public Class DefPrint
         Dim s1 As String = ""
         'Get list
         For i = 0 To vT.Count - 1
-            If vT(i)(sField).ToString <> "~na~" Then
+            If vT(i)(sField).ToString <> gcNA Then
                 s1 = s1 & vT(i)(sField).ToString & ">"
             End If
         Next i

@@ -464,15 +464,15 @@ Public Class DefData
 
             For MyCol = 0 To dt.Columns.Count - 1
                 If dt.Columns(MyCol).ColumnName = "Purchased" Then
-                    If MyRow.Item(MyCol).ToString.Length = 0 Then MyRow.Item(MyCol) = "~na~"
+                    If MyRow.Item(MyCol).ToString.Length = 0 Then MyRow.Item(MyCol) = gcNA
                 End If
                 If dt.Columns(MyCol).ColumnName = "From" Then
-                    If MyRow.Item(MyCol).ToString.Length = 0 Then MyRow.Item(MyCol) = "~na~"
+                    If MyRow.Item(MyCol).ToString.Length = 0 Then MyRow.Item(MyCol) = gcNA
                 End If
 
                 MyVal = MyRow(MyCol).ToString
                 For c = 0 To UBound(MarkArrOld)
-                    If MyVal = MarkArrOld(c) Then MyRow.Item(MyCol) = "~na~"
+                    If MyVal = MarkArrOld(c) Then MyRow.Item(MyCol) = gcNA
                 Next
             Next
 

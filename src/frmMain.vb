@@ -1068,13 +1068,13 @@ Public Class frmMain
             myrow.Item("Client") = myClient
             myrow.Item("Reason") = myReason
             myrow.Item("Type") = myType
-            myrow.Item("Purchased") = "~na~"
-            myrow.Item("From") = "~na~"
+            myrow.Item("Purchased") = gcNA
+            myrow.Item("From") = gcNA
             myrow.Item("Cost") = 0
             myrow.Item("Units") = 0
             myrow.Item("FinYear") = "2004"
             myrow.Item("QRT") = "2005-2"
-            myrow.Item("Note") = "ok"
+            myrow.Item("Note") = gcOk
             myDS.T.Rows.Add(myrow)
         Next
         myDS.T.AcceptChanges()

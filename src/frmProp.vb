@@ -109,7 +109,7 @@ Public Class frmProp
                 If Not (Buffer Is Nothing) AndAlso Not Buffer = "" Then
                     Try
                         Buffer = CleanText(Buffer)
-                        If (Buffer <> "") AndAlso ("~na~" <> Buffer.ToLower) Then
+                        If (Buffer <> "") AndAlso (gcNA <> Buffer.ToLower) Then
                             ComboImport.Items.Add(Buffer)
                         End If
                     Catch ex As Exception
@@ -124,7 +124,7 @@ Public Class frmProp
                     If Not (Buffer Is Nothing) AndAlso Not Buffer = "" Then
                         Try
                             Buffer = CleanText((Buffer))
-                            If (Buffer <> "") AndAlso ("~na~" <> Buffer.ToLower) Then
+                            If (Buffer <> "") AndAlso (gcNA <> Buffer.ToLower) Then
                                 ComboImport.Items.Add(Buffer)
                             End If
                         Catch ex As Exception
@@ -168,7 +168,7 @@ Public Class frmProp
         ' rejected as a duplicate key, the log shows "2 items added".
         Num = Listnow.Items.Count
         If ComboImport.Text <> "" Then
-            If ("~na~" <> ComboImport.Text.ToLower) Then
+            If (gcNA <> ComboImport.Text.ToLower) Then
                 ' Typed text that also appears among the imported items is skipped here so that
                 ' the loop below adds it only once.
                 If ComboImport.FindStringExact(ComboImport.Text) < 0 Then
@@ -308,7 +308,7 @@ Public Class frmProp
         If (sReplace = "") Or (sReplace = OldValue) Then
             Exit Sub
         End If
-        If "~na~" = sReplace.ToLower Then
+        If gcNA = sReplace.ToLower Then
             Notify("frmProp.butReplace", "Invalid phrase")
             Exit Sub
         End If
@@ -379,7 +379,7 @@ Public Class frmProp
     End Sub
 
     Private Sub showScreen()
-        butReplace.Enabled = "~na~" <> Listnow.Text.ToLower
+        butReplace.Enabled = gcNA <> Listnow.Text.ToLower
     End Sub
 
 End Class

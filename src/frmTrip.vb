@@ -124,7 +124,7 @@ Public Class frmTrip
 			End If
 			' CommonUpdate resets Note to "?", so only NoteCreate can change it. Any other value
 			' only warns, and the trip stays saved.
-			If (NowRow.Item("Note").ToString = "ok") Or (NowRow.Item("Note").ToString = "?") Then
+			If (NowRow.Item("Note").ToString = gcOk) Or (NowRow.Item("Note").ToString = "?") Then
 			Else
 				MyCore.NotifyError("frmtrip", "Warning record [" & NowRow("ID").ToString & "] conflicts with another")
 			End If
@@ -176,8 +176,8 @@ Public Class frmTrip
 		EditRow("Note") = "?"c
 		' not needed but needs to be there ... ?
 		EditRow("Purchase") = False
-		EditRow("Purchased") = "~na~"
-		EditRow("From") = "~na~"
+		EditRow("Purchased") = gcNA
+		EditRow("From") = gcNA
 		EditRow("Units") = 0
 		EditRow("Cost") = 0
 	End Sub
@@ -527,10 +527,10 @@ Public Class frmTrip
 		Dim msg As String = "Markers are used to identify start and end of financial year" & vbCrLf
 		If MyCore.Ask("frmTrip.butMarked", msg & "Create a marker for a financial year?") Then Exit Sub
 		' The same filler as the unused purchase columns. It passes CheckCombo for the save.
-		Me.Reason.Text = "~na~"
-		Me.Driver.Text = "~na~"
-		Me.Client.Text = "~na~"
-		Me.Type.Text = "~na~"
+		Me.Reason.Text = gcNA
+		Me.Driver.Text = gcNA
+		Me.Client.Text = gcNA
+		Me.Type.Text = gcNA
 		' Nothing on this form sets it back to False except reload.
 		Marked = True 
 		ShowValues
