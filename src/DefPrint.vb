@@ -299,7 +299,7 @@ Public Class DefPrint
         Clear()
         mainHeading = "All Stored By Car Within Each Fiancial Year " & FinYearPeriod()
         Try
-            Dim Sallign() As String = Split("Car,FinYear,DateStart,DateEnd,OdoStart,OdoEnd,Distance,BTravel,B%,Cost,Not Ok", ",")
+            Dim sHeadings() As String = Split("Car,FinYear,DateStart,DateEnd,OdoStart,OdoEnd,Distance,BTravel,B%,Cost,Not Ok", ",")
             Dim sCar() As String = ValuesUnique("Car")
             Dim sFinYear() As String = ValuesUnique("FinYear")
             For i = 0 To UBound(sCar)
@@ -317,16 +317,16 @@ Public Class DefPrint
             ' Row 0 holds the headings and row i+1 holds record i. Each record must split into at
             ' least as many ">" fields as there are headings, so car and year values must not
             ' contain ">" or "<".
-            Dim Report(UBound(x) + 1, UBound(Sallign)) As String
+            Dim Report(UBound(x) + 1, UBound(sHeadings)) As String
 
-            For j = 0 To UBound(Sallign)
-                Report(0, j) = Sallign(j)
+            For j = 0 To UBound(sHeadings)
+                Report(0, j) = sHeadings(j)
             Next j
 
             Dim e() As String
             For i = 0 To UBound(x)
                 e = Split(x(i), ">")
-                For j = 0 To UBound(Sallign)
+                For j = 0 To UBound(sHeadings)
                     Report(i + 1, j) = e(j)
                 Next j
             Next i
@@ -510,7 +510,7 @@ Public Class DefPrint
         Dim c As DataRowView
         Dim s As String = ""
         Dim sfields() As String
-        Dim sAllign As String = ""
+        Dim sReport As String = ""
         'create  list of  fields in order the view settings 
         Dim DVOrdered As New DataView(ViewPrintSelection)
         DVOrdered.Sort = "Order"
@@ -528,28 +528,28 @@ Public Class DefPrint
         Dim nUBound As Integer = UBound(FieldNames)
         Dim f As String
         Dim v As String
-        Dim FieldNamesDV As String = ""
+        Dim sAllign As String = ""
         Try
             'create an AllignmentList and FieldList
             For i = 0 To nUBound
                 f = FieldNames(i)
                 Select Case myDS.T.Columns(f).DataType.ToString
                     Case "System.String"
-                        FieldNamesDV &= "L" & ">"
+                        sAllign &= "L" & ">"
                     Case "System.Boolean"
-                        FieldNamesDV &= "L" & ">"
+                        sAllign &= "L" & ">"
                     Case "System.Double"
-                        FieldNamesDV &= "R" & ">"
+                        sAllign &= "R" & ">"
                     Case "System.Integer", "System.Int32", "System.Int16", "System.Int64"
-                        FieldNamesDV &= "R" & ">"
+                        sAllign &= "R" & ">"
                 End Select
-                sAllign = sAllign & f & ">"
+                sReport = sReport & f & ">"
             Next i
+            sReport = sReport.TrimEnd(">")
             sAllign = sAllign.TrimEnd(">")
-            FieldNamesDV = FieldNamesDV.TrimEnd(">")
-            Dim ColumnAllignment() As String = Split(FieldNamesDV, ">")
+            Dim ColumnAllignment() As String = Split(sAllign, ">")
 
-            ' sAllign already holds the field names as row 0. Each row of the view adds a "<"
+            ' sReport already holds the field names as row 0. Each row of the view adds a "<"
             ' record of ">"-separated values, so values containing "<" or ">" would shift columns.
             For Each c In vT
 
@@ -571,10 +571,10 @@ Public Class DefPrint
                     End Select
                     s = s & v & ">"
                 Next i
-                sAllign = sAllign & "<" & s
+                sReport = sReport & "<" & s
             Next
-            sAllign = sAllign.TrimEnd("<")
-            Dim TReport() As String = Split(sAllign, "<")
+            sReport = sReport.TrimEnd("<")
+            Dim TReport() As String = Split(sReport, "<")
             Dim Report(UBound(TReport), nUBound) As String
 
             Dim x() As String
@@ -684,11 +684,11 @@ Public Class DefPrint
         Next i
         Return nSum
     End Function
-    Private Function sumTraveled(ByVal dt As DataView) As Double
+    Private Function sumTraveled(ByVal dv As DataView) As Double
         Dim i As Integer
         Dim nSum As Double = 0.0#
-        For i = 0 To dt.Count - 1
-            nSum = nSum + Val(dt(i)("Traveled"))
+        For i = 0 To dv.Count - 1
+            nSum = nSum + Val(dv(i)("Traveled"))
         Next i
         Return nSum
     End Function

@@ -37,7 +37,7 @@ Module Module1
     Public Const cInvalid As String = "<>[]{}*%""'\"
     Public Const gcNA As String = "~na~"
     Public Const cBuyUrl As String = "http://www.melmetor.com.au/clp/clpOrder.htm"
-    Public Const cDownloadUlr As String = "http://www.melmetor.com.au/clp/clps.txt"
+    Public Const cDownloadUrl As String = "http://www.melmetor.com.au/clp/clps.txt"
     Public Const gHomeUrl As String = "http://www.melmetor.com.au/clp/clpHome.htm"
     Public Const gUpgradeUrl As String = "http://www.melmetor.com.au/clp/clpUpgrade.htm"
     Public Const cNoteCheckSort As String = "OdoStart,OdoEnd,Marker DESC,ID"
@@ -833,41 +833,41 @@ Module Module1
         End Try
     End Sub
     Private Function NoteCheckTwo(ByVal i As Integer, ByVal dv As DataView) As String
-        Dim sEnd As String
-        Dim o As Double
-        Dim q As Double
-        Dim p As Double
-        Dim s As Double
+        Dim PrevDateEnd As String
+        Dim PrevOdoEnd As Double
+        Dim ThisOdoEnd As Double
+        Dim PrevOdoStart As Double
+        Dim ThisOdoStart As Double
         Dim x As String
-        Dim xDateEnd As String
-        Dim yDateEnd As String
+        Dim PrevDateStart As String
+        Dim ThisDateStart As String
         NoteCheckTwo = ""
-        o = Val(dv(i - 1)("OdoEnd"))
-        q = Val(dv(i)("OdoEnd"))
-        p = Val(dv(i - 1)("OdoStart"))
-        s = Val(dv(i)("OdoStart"))
-        xDateEnd = dv(i - 1)("DateStart").ToString
-        yDateEnd = dv(i)("DateStart").ToString
-        sEnd = dv(i - 1)("DateEnd").ToString
-        If o = q AndAlso p = s AndAlso xDateEnd = yDateEnd Then
+        PrevOdoEnd = Val(dv(i - 1)("OdoEnd"))
+        ThisOdoEnd = Val(dv(i)("OdoEnd"))
+        PrevOdoStart = Val(dv(i - 1)("OdoStart"))
+        ThisOdoStart = Val(dv(i)("OdoStart"))
+        PrevDateStart = dv(i - 1)("DateStart").ToString
+        ThisDateStart = dv(i)("DateStart").ToString
+        PrevDateEnd = dv(i - 1)("DateEnd").ToString
+        If PrevOdoEnd = ThisOdoEnd AndAlso PrevOdoStart = ThisOdoStart AndAlso PrevDateStart = ThisDateStart Then
             NoteCheckTwo = NoteCheckTwo & "(dup)"
         End If
-        If o > s Then
+        If PrevOdoEnd > ThisOdoStart Then
             NoteCheckTwo = NoteCheckTwo & "(o s,e)"
         End If
-        If p > s Then
+        If PrevOdoStart > ThisOdoStart Then
             NoteCheckTwo = NoteCheckTwo & "(o s,s)"
         End If
         If Val(dv(i - 1)("OdoEnd")) > Val(dv(i)("OdoEnd")) Then
             NoteCheckTwo = NoteCheckTwo & "(o e,e)"
         End If
-        If xDateEnd > yDateEnd Then
+        If PrevDateStart > ThisDateStart Then
             NoteCheckTwo = NoteCheckTwo & "(d s,s)"
         End If
-        If sEnd > yDateEnd Then
+        If PrevDateEnd > ThisDateStart Then
             NoteCheckTwo = NoteCheckTwo & "(d s,e)"
         End If
-        If sEnd > dv(i)("DateEnd").ToString Then
+        If PrevDateEnd > dv(i)("DateEnd").ToString Then
             NoteCheckTwo = NoteCheckTwo & "(d e,e)"
         End If
     End Function

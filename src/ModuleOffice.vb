@@ -66,9 +66,9 @@ Module ModuleOffice
             Dim objExcel = CreateObject("Excel.Application")
             ' This expects the new workbook to have at least two sheets. Otherwise Worksheets(2)
             ' throws, and the catch below reports the error.
-            Dim objOpenWorkSheet = objExcel.Workbooks.Add
-            Dim wksh As Object = objOpenWorkSheet.Worksheets(1)
-            Dim wksh2 As Object = objOpenWorkSheet.Worksheets(2)
+            Dim objWorkBook = objExcel.Workbooks.Add
+            Dim wksh As Object = objWorkBook.Worksheets(1)
+            Dim wksh2 As Object = objWorkBook.Worksheets(2)
             wksh.Name = "Current View"
             wksh2.name = "Comments"
             ' Excel stays hidden and calculation stays off while the cells are filled, and both

@@ -22,7 +22,7 @@ Partial Public Class frmFilterValue
 
 #End Region
 
-    Private Sub frmSelectFilterValue_Load( _
+    Private Sub frmFilterValue_Load( _
     ByVal sender As Object, _
     ByVal e As System.EventArgs) _
     Handles MyBase.Load
@@ -247,7 +247,7 @@ Partial Public Class frmFilterValue
         UpdateScreen()
     End Sub
 
-    Private Sub frmSelectFilterValue_Closing( _
+    Private Sub frmFilterValue_Closing( _
     ByVal sender As Object, _
     ByVal e As System.ComponentModel.CancelEventArgs) _
     Handles MyBase.Closing

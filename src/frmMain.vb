@@ -348,7 +348,7 @@ Public Class frmMain
 
 #Region " Local Event  Procedures"
 
-    Private Sub frmTrips_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' Data is saved on every close, including File Exit, before QuitApp runs. QuitApp's
         ' Application.Exit raises this event again on Mono, so the second call returns at once.
         Static bClosing As Boolean
@@ -358,7 +358,7 @@ Public Class frmMain
         QuitApp()
     End Sub
 
-    Private Sub frmTrips_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' AllStart runs before anything reads myDS. The Sys table must have at least one row,
             ' or the load error is reported.
@@ -398,14 +398,14 @@ Public Class frmMain
         Ms.Wait()
         ' The car and the list position are read before the row is deleted. NoteCreate needs the
         ' car afterwards, and the position picks the neighbour to select.
-        Dim isBuild As String = NowRow("Car").ToString
+        Dim sCar As String = NowRow("Car").ToString
         Dim iRow As Integer = lvTrips.SelectedIndices.Item(0)
         Try
             LogOnly("frmTrips.butDel", NowRow("ID").ToString & " deleted")
             NowRow.Delete()
             ' AcceptChanges removes the deleted row for good; nothing here can restore it.
             myDS.T.AcceptChanges()
-            NoteCreate(isBuild, False)
+            NoteCreate(sCar, False)
             lvTrips.Items.Item(iRow).Remove()
         Catch ex As Exception
             NotifyError("frmTrips.butDel", "Error in deleting " & NowRow("ID").ToString & " " & ex.Message)
@@ -600,15 +600,15 @@ Public Class frmMain
     Private Sub MenuToolsImportXML_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuToolsImportXML.Click
         'Import external xml file 
         If Ask("DataLoadXML", "** WARNING ** current data will be replaced. Do you wish to proceed") Then Return
-        Dim mySaveFileDialog As New OpenFileDialog
-        mySaveFileDialog.InitialDirectory = Environment.CurrentDirectory
-        mySaveFileDialog.Filter = "XML files (*.xml)|*.xml|All files (*.*)|*.*"
-        mySaveFileDialog.FilterIndex = 1
-        mySaveFileDialog.DefaultExt = "xml"
-        mySaveFileDialog.Title = "Please specify XML file to be imported"
-        mySaveFileDialog.RestoreDirectory = True
-        If mySaveFileDialog.ShowDialog() = DialogResult.OK Then
-            Dim FilePath As String = mySaveFileDialog.FileName.Trim
+        Dim myOpenFileDialog As New OpenFileDialog
+        myOpenFileDialog.InitialDirectory = Environment.CurrentDirectory
+        myOpenFileDialog.Filter = "XML files (*.xml)|*.xml|All files (*.*)|*.*"
+        myOpenFileDialog.FilterIndex = 1
+        myOpenFileDialog.DefaultExt = "xml"
+        myOpenFileDialog.Title = "Please specify XML file to be imported"
+        myOpenFileDialog.RestoreDirectory = True
+        If myOpenFileDialog.ShowDialog() = DialogResult.OK Then
+            Dim FilePath As String = myOpenFileDialog.FileName.Trim
             If FilePath = "" Then
                 Exit Sub
             End If
@@ -621,7 +621,7 @@ Public Class frmMain
             myDS.Ds.AcceptChanges()
             myDS.DataLoad(FilePath, True)
             NowRow = Nothing
-            frmTrips_Load(sender, e)
+            frmMain_Load(sender, e)
             GotoNow()
             ScreenUpdate()
             lvTrips.Visible = True
@@ -972,7 +972,7 @@ Public Class frmMain
             Exit Sub
         End If
         Ms.Wait()
-        Dim myObjWriter As IO.StreamReader
+        Dim myObjReader As IO.StreamReader
         Dim myString As String
         Dim myweb As System.Net.WebClient
         Try
@@ -992,12 +992,12 @@ Public Class frmMain
         End If
         Dim myVerCurrent As Double
         Try
-            myObjWriter = New IO.StreamReader(gFileTemp)
-            myString = myObjWriter.ReadLine()
+            myObjReader = New IO.StreamReader(gFileTemp)
+            myString = myObjReader.ReadLine()
             ' Val reads the leading number of the first line. "3.1 beta" gives 3.1, so an upgrade
             ' is offered. Text with no leading number gives 0 and is treated as latest.
             myVerCurrent = Val(myString)
-            myObjWriter.Close()
+            myObjReader.Close()
         Catch ex As Exception
             NotifyError("butUpdates", "Error reading update file and please try again")
             Exit Sub
@@ -1096,12 +1096,12 @@ Public Class frmMain
             Ms.Wait()
             ' IDs are copied from the list before any delete, because each Delete can change vT's
             ' rows and positions while the list items stay put.
-            Dim ipos(lvTrips.Items.Count - 1) As Integer
+            Dim iRowId(lvTrips.Items.Count - 1) As Integer
             For i = 0 To lvTrips.Items.Count - 1
-                ipos(i) = CInt(lvTrips.Items.Item(i).Text)
+                iRowId(i) = CInt(lvTrips.Items.Item(i).Text)
             Next
             For i = 0 To lvTrips.Items.Count - 1
-                myrow = myDS.T.Rows.Find(ipos(i))
+                myrow = myDS.T.Rows.Find(iRowId(i))
                 ' Locked rows are never deleted here; only unlocked rows that are shown in the
                 ' list are removed.
                 If Not CBool(myrow("Locked")) Then

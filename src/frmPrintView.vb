@@ -565,18 +565,18 @@ Public Class frmPrintView
 
     Private Sub listStored_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles listStored.DoubleClick
         Dim iSelectedIndex As Integer
-        Dim drDelete As DataRow
+        Dim drLoad As DataRow
         ' Load Print Selection 
         iSelectedIndex = listStored.SelectedIndex()
         ' return if nothing highlighted
         If iSelectedIndex < 0 Then Exit Sub
         ' get row
-        drDelete = PrintSaved.Rows.Find(listStored.Text)
+        drLoad = PrintSaved.Rows.Find(listStored.Text)
         ' return if didn't find what was expected
-        If MyCore.Ask("frmPrintView", "Load " & drDelete.Item("Name").ToString) Then Exit Sub
+        If MyCore.Ask("frmPrintView", "Load " & drLoad.Item("Name").ToString) Then Exit Sub
 
         ' load records
-        PrintLoad(drDelete.Item("Value").ToString)
+        PrintLoad(drLoad.Item("Value").ToString)
     End Sub
 
     Private Sub listStored_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles listStored.SelectedIndexChanged
@@ -591,8 +591,8 @@ Public Class frmPrintView
         Dim printFontBold As System.Drawing.Font
         Dim PrintRecord As DefListRec
         Dim yPos As Single
-        Dim topMargin As Integer
-        Dim LineCount As Single
+        Dim MaxLine As Integer
+        Dim LineHeight As Single
         Dim strText As String
         Dim xPos As Single
         Try
@@ -608,33 +608,33 @@ Public Class frmPrintView
             printFontBold = New System.Drawing.Font("Courier New", 8, FontStyle.Bold)
             printFont = New System.Drawing.Font("Courier New", 8, FontStyle.Regular)
             ' Line height is the measured height of two bold characters.
-            LineCount = e.Graphics.MeasureString("XX", printFontBold).Height
+            LineHeight = e.Graphics.MeasureString("XX", printFontBold).Height
 
             ' Starts one line above the top margin because the heading step adds one line before
             ' drawing.
-            yPos = myListing.DefaultPageSettings.Margins.Top - LineCount
+            yPos = myListing.DefaultPageSettings.Margins.Top - LineHeight
             If myListing.DefaultPageSettings.Landscape Then
                 ' PaperSize is given in portrait terms, so in landscape the printable height comes
-                ' from the paper width. topMargin holds the lowest y a line may start at.
-                topMargin = myListing.DefaultPageSettings.PaperSize.Width - myListing.DefaultPageSettings.Margins.Left
+                ' from the paper width. MaxLine holds the lowest y a line may start at.
+                MaxLine = myListing.DefaultPageSettings.PaperSize.Width - myListing.DefaultPageSettings.Margins.Left
             Else
-                topMargin = myListing.DefaultPageSettings.PaperSize.Height - myListing.DefaultPageSettings.Margins.Bottom
+                MaxLine = myListing.DefaultPageSettings.PaperSize.Height - myListing.DefaultPageSettings.Margins.Bottom
             End If
             ' allow for header 
-            topMargin -= CInt(LineCount)
+            MaxLine -= CInt(LineHeight)
 
             'Print out the heading on the listing
             gPrintPageNumber += 1
             strText = mainHeading & " - " & MyName & " Page " & gPrintPageNumber.ToString & " as at " & Format(Now, "yyy/MM/dd") _
              & " " & Format(Now, "T")
             xPos = myListing.DefaultPageSettings.Margins.Left
-            yPos += LineCount
+            yPos += LineHeight
             e.Graphics.DrawString(strText, printFont, Brushes.Black, _
               New PointF(xPos, yPos))
             ' print out sort description
             ' one gap
-            yPos += LineCount
-            yPos += LineCount
+            yPos += LineHeight
+            yPos += LineHeight
             e.Graphics.DrawString(subHeading, printFontBold, Brushes.Black, _
                       New PointF(xPos, yPos))
 
@@ -643,9 +643,9 @@ Public Class frmPrintView
                 PrintRecord = CType(gPrint.QueGet(), DefListRec)
                 If PrintRecord.BoldFont Then
                     ' Bold records get 1.4 lines of space, e.g. a 12-unit line height gives 16.8.
-                    yPos += LineCount * 14 / 10
+                    yPos += LineHeight * 14 / 10
                 Else
-                    yPos += LineCount
+                    yPos += LineHeight
                 End If
 
                 If PrintRecord.BoldFont Then
@@ -658,7 +658,7 @@ Public Class frmPrintView
 
                 ' The bound is checked after drawing, so the record that crosses it is printed on
                 ' this page and not repeated. A last record that fills the page ends the job.
-                If CInt(yPos) >= topMargin AndAlso gPrint.QueCount > 0 Then
+                If CInt(yPos) >= MaxLine AndAlso gPrint.QueCount > 0 Then
                     ' for more than 1 page
                     e.HasMorePages = True
                     gPrintFirstTime = False
