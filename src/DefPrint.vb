@@ -109,9 +109,9 @@ Public Class DefPrint
                 Else
                     Select Case myDS.T.Columns(i).DataType.ToString
                         Case "System.String"
-                            If IsDBNull(dr(i)) Then sv = "" Else sv = dr(i).ToString
+                            sv = dr(i).ToString
                         Case "System.Boolean"
-                            If IsDBNull(dr(i)) Then sv = "" Else sv = FormatBoolean(dr(i))
+                            sv = FormatBoolean(dr(i))
                         Case "System.Double"
                             sv = FormatValue(dr(i))
                         Case "System.Integer", "System.Int32", "System.Int16", "System.Int64"
@@ -509,7 +509,6 @@ Public Class DefPrint
         Dim i As Integer
         Dim c As DataRowView
         Dim s As String = ""
-        Dim sfields() As String
         Dim sReport As String = ""
         'create  list of  fields in order the view settings 
         Dim DVOrdered As New DataView(ViewPrintSelection)
@@ -755,7 +754,6 @@ Public Class DefPrint
         DV.Sort = ReportCarSort
         DV.RowFilter = "Car = '" & Replace(sCar, "'", "''") & "' And FinYear = '" & Replace(sFinYear, "'", "''") & "' AND Purchase = False"
         DV.RowStateFilter = DataViewRowState.CurrentRows
-        DV.RowStateFilter = DataViewRowState.CurrentRows
         Dim MinMax(1) As Double
         If DV.Count = 0 Then
             MinMax(0) = 0
@@ -781,7 +779,6 @@ Public Class DefPrint
         Dim DV As New DataView(myDS.T)
         DV.RowFilter = "Car = '" & Replace(sCar, "'", "''") & "' And FinYear = '" & Replace(sFinYear, "'", "''") & "' AND Purchase = False"
         DV.RowStateFilter = DataViewRowState.CurrentRows
-        DV.RowStateFilter = DataViewRowState.CurrentRows
         Dim nSum As Double = 0.0#
         If DV.Count = 0 Then
         Else
@@ -800,7 +797,6 @@ Public Class DefPrint
     Private Function CostSum(ByVal sCar As String, ByVal sFinYear As String) As Double
         Dim DV As New DataView(myDS.T)
         DV.RowFilter = "Car = '" & Replace(sCar, "'", "''") & "' And FinYear = '" & Replace(sFinYear, "'", "''") & "' AND Purchase = True"
-        DV.RowStateFilter = DataViewRowState.CurrentRows
         DV.RowStateFilter = DataViewRowState.CurrentRows
 
         Dim nSum As Double = 0.0#

@@ -81,7 +81,6 @@ Module Module1
         AlreadyStarted = True
     End Sub
     Public Sub QuitApp()
-        Const MySub As String = "QuitApp"
         Try
         Catch ex As Exception
         Finally
@@ -117,10 +116,6 @@ Module Module1
         Const MySub As String = "BackupData"
         Dim iFile As Integer
         Dim sFile As String
-        Dim xSys As Exception
-        Dim xOld As Exception
-        Dim xErase As Exception
-        Dim xNew As Exception
 
         Try
             If Not IO.Directory.Exists(BackUpDir) Then
@@ -136,8 +131,7 @@ Module Module1
             Try
                 System.IO.File.Delete(sFile)
             Catch ex As Exception
-                xErase = ex
-                MyCore.NotifyError(MySub, "[Backup] Attempting to delete" & sFile & " error: " & xErase.Message & " backup failed")
+                MyCore.NotifyError(MySub, "[Backup] Attempting to delete" & sFile & " error: " & ex.Message & " backup failed")
                 Exit Sub
             End Try
         End If
@@ -148,8 +142,7 @@ Module Module1
                 Try
                     System.IO.File.Move(sFile, BackUpDir & "\" & BackUpPrefix & (iFile + 1).ToString & ".xml")
                 Catch ex As Exception
-                    xOld = ex
-                    MyCore.NotifyError(MySub, "[Backup] Attempting to rename " & sFile & " error: " & xOld.Message & " backup failed")
+                    MyCore.NotifyError(MySub, "[Backup] Attempting to rename " & sFile & " error: " & ex.Message & " backup failed")
                     Exit Sub
                 End Try
             End If
@@ -159,8 +152,7 @@ Module Module1
             Try
                 System.IO.File.Move(gFileData, BackUpDir & "\" & BackUpPrefix & "0.xml")
             Catch ex As Exception
-                xSys = ex
-                MyCore.NotifyError(MySub, "[Backup] Attempting to rename " & gFileData & " to " & BackUpDir & "\0.xml" & " error: " & xSys.Message & " backup failed")
+                MyCore.NotifyError(MySub, "[Backup] Attempting to rename " & gFileData & " to " & BackUpDir & "\0.xml" & " error: " & ex.Message & " backup failed")
                 Exit Sub
             End Try
         End If
@@ -168,8 +160,7 @@ Module Module1
         Try
             myDS.Ds.WriteXml(gFileData)
         Catch ex As Exception
-            xNew = ex
-            MyCore.NotifyError(MySub, "[Backup] Attempting to save data to " & gFileData & " error: " & xNew.Message & " backup failed")
+            MyCore.NotifyError(MySub, "[Backup] Attempting to save data to " & gFileData & " error: " & ex.Message & " backup failed")
             Exit Sub
         End Try
         MyCore.LogOnly(MySub, "Backup done")
@@ -289,7 +280,6 @@ Module Module1
         DataUpdate()
         Dim r As DataRow
         Dim i As Integer
-        Dim iMax As Integer
         For Each r In myDS.SoF.Rows
             For i = 0 To myDS.SoF.Columns.Count - 1
                 If myDS.SoF.Columns(i).DataType.ToString = "System.String" Then
@@ -304,7 +294,6 @@ Module Module1
         DataUpdate()
         Dim r As DataRow
         Dim i As Integer
-        Dim iMax As Integer
         For Each r In myDS.SoF.Rows
             For i = 0 To myDS.SoF.Columns.Count - 1
                 If myDS.SoF.Columns(i).DataType.ToString = "System.String" Then
@@ -379,11 +368,8 @@ Module Module1
         Next
     End Sub
     Public Sub ActivatePrevInstance(ByVal sAppToFind As String)
-        Dim comm As New Process
         Dim allProc() As Process = Process.GetProcesses
-        Dim res As Long
         Dim hnd As Long
-        Dim re As Long
         Dim p As Process
 
         For Each p In allProc
@@ -397,10 +383,10 @@ Module Module1
         If hnd = 0 Then Exit Sub
 
         ' Restore application to full size if it's minimized. 
-        res = OpenIcon(hnd)
+        OpenIcon(hnd)
 
         ' Set our application as the foreground application. 
-        re = SetForegroundWindow(hnd)
+        SetForegroundWindow(hnd)
         End
     End Sub
 
@@ -410,7 +396,6 @@ Module Module1
         Try
             'Set some system Variables
             Ms.Ready()
-            Dim PrintSettings As PrinterSettings
             Dim PreView As PrintPreviewDialog
             gPrintPageNumber = 0
             gPrintFirstTime = True
@@ -433,9 +418,6 @@ Module Module1
                 xDoc.PrinterSettings = PageNew.PrinterSettings
                 gPrintPageNumber = 0
                 gPrintFirstTime = True
-                'create a new print settings class
-                PrintSettings = New PrinterSettings()
-
                 'this is the object that will be used to preview the pages
                 PreView = New PrintPreviewDialog()
 
@@ -557,7 +539,7 @@ Module Module1
     Public Sub ComboPropertyAdd(ByVal cb As ComboBox, ByVal iKey As Integer)
         cb.Text = CleanText(cb.Text)
         If cb.Text = "" Then Exit Sub
-        TextPropertyAdd((CStr(cb.Text)), iKey)
+        TextPropertyAdd(cb.Text, iKey)
     End Sub
     Public Sub TextPropertyAdd(ByVal sText As String, ByVal iKey As Integer)
         Const MySub As String = "TextPropertyAdd"
@@ -630,10 +612,10 @@ Module Module1
             End If
         Next
         If screenNoteLegend.Length > 0 Then
-            screenNoteLegend = screenNoteLegend.TrimEnd(CChar(" "))
-            screenNoteLegend = screenNoteLegend.TrimEnd(CChar(";"))
-            screenNoteLegend = screenNoteLegend.TrimEnd(CChar(" "))
-            screenNoteLegend = screenNoteLegend.TrimEnd(CChar(";"))
+            screenNoteLegend = screenNoteLegend.TrimEnd(" "c)
+            screenNoteLegend = screenNoteLegend.TrimEnd(";"c)
+            screenNoteLegend = screenNoteLegend.TrimEnd(" "c)
+            screenNoteLegend = screenNoteLegend.TrimEnd(";"c)
             Return screenNoteLegend
         End If
         Return s
@@ -695,7 +677,6 @@ Module Module1
     Public FinYearOption As Integer = 0
     Public Function FinYear(ByVal sQRT As String) As String
         Dim s As String
-        Dim sMonth As String
         If IsDBNull(sQRT) Then Return "????"
         Dim qp() As String
         qp = Split(sQRT, "-")
@@ -703,7 +684,6 @@ Module Module1
             Return "????"
         End If
         Dim iYear As Integer = CInt(qp(0))
-        sMonth = qp(1)
         Select Case FinYearOption
             Case 0
                 If InStr("34", qp(1)) > 0 Then
@@ -714,14 +694,14 @@ Module Module1
                 If InStr("123", qp(1)) > 0 Then
                     Return (iYear - 1).ToString
                 End If
-                Return (iYear).ToString
+                Return iYear.ToString
             Case 2
                 Return iYear.ToString
             Case 3
                 If InStr("1", qp(1)) > 0 Then
                     Return (iYear - 1).ToString
                 End If
-                Return (iYear).ToString
+                Return iYear.ToString
         End Select
         Return s
     End Function
@@ -838,7 +818,6 @@ Module Module1
         Dim ThisOdoEnd As Double
         Dim PrevOdoStart As Double
         Dim ThisOdoStart As Double
-        Dim x As String
         Dim PrevDateStart As String
         Dim ThisDateStart As String
         NoteCheckTwo = ""
@@ -858,7 +837,7 @@ Module Module1
         If PrevOdoStart > ThisOdoStart Then
             NoteCheckTwo = NoteCheckTwo & "(o s,s)"
         End If
-        If Val(dv(i - 1)("OdoEnd")) > Val(dv(i)("OdoEnd")) Then
+        If PrevOdoEnd > ThisOdoEnd Then
             NoteCheckTwo = NoteCheckTwo & "(o e,e)"
         End If
         If PrevDateStart > ThisDateStart Then

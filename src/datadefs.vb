@@ -105,18 +105,14 @@ Public Class FilterInfo
     End Sub
 
     Function Merge() As String
-        Dim s As String
         ' The order must match the slot order that ValuesSet reads back. Value is already quoted,
         ' so the quotes survive the round trip.
-        s = DataType & SeperateChar & AndOr & SeperateChar & FieldName & SeperateChar & XRelation & SeperateChar & Value
-        Merge = s
+        Return DataType & SeperateChar & AndOr & SeperateChar & FieldName & SeperateChar & XRelation & SeperateChar & Value
     End Function
 
     Function Show() As String
-        Dim s As String
         ' Builds a row filter fragment, for example AND Car = 'abc'.
-        s = AndOr & " " & FieldName & " " & XRelation & " " & Value
-        Show = s
+        Return AndOr & " " & FieldName & " " & XRelation & " " & Value
     End Function
 
 End Class
@@ -402,7 +398,6 @@ Public Class DefData
             FinYearOption = myDS.Sys.Rows(0).Item("FinYear")
 
             'Link data view to data
-            vT = Nothing
             vT = New DataView(myDS.T)
             ' CurrentRows hides deleted rows from the view.
             vT.RowStateFilter = DataViewRowState.CurrentRows
@@ -508,8 +503,6 @@ Public Class DefData
     ''' Same replacements as CheckTableForNulls, but the changes stay pending on the row.
     ''' </summary>
     Public Sub CheckRowForNulls(ByVal dr As DataRow)
-        Dim h As Boolean = False
-
         Dim c As Integer
         For c = 0 To dr.Table.Columns.Count - 1
             If IsDBNull(dr.Item(c)) Then

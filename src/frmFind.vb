@@ -8,7 +8,6 @@ Public Class frmFind
 	End Sub
 	
 	Dim bOkOrCancelButton As Boolean = False
-	Dim ItemType As Integer
 	Dim mLoading As Boolean = True
 	
 	Private Sub frmFind_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -40,7 +39,6 @@ Public Class frmFind
 	Private Sub LoadListBox()
 		Dim i As Integer
 		Dim MinI As Integer
-		Dim MaxI As Integer
 		Dim ColType As String = myDS.T.Columns.Item(ListBoxCol.Text).DataType.ToString
 		Dim n As Integer = vT.Count - 1
 		Dim vT1(n) As String

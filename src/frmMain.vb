@@ -570,8 +570,7 @@ Public Class frmMain
             ' other table is written whole. Table T is emptied and refilled from vT, so only the
             ' rows in view, in view order, are exported.
             myDS.Ds.AcceptChanges()
-            Dim newDS As New System.Data.DataSet()
-            newDS = CType(myDS.Ds.Copy(), DataSet)
+            Dim newDS As DataSet = myDS.Ds.Copy()
             Dim dt As DataTable = newDS.Tables("T")
             dt.Clear()
             dt.AcceptChanges()

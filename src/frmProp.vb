@@ -123,7 +123,7 @@ Public Class frmProp
                     Buffer = sr.ReadLine()
                     If Not (Buffer Is Nothing) AndAlso Not Buffer = "" Then
                         Try
-                            Buffer = CleanText((Buffer))
+                            Buffer = CleanText(Buffer)
                             If (Buffer <> "") AndAlso (gcNA <> Buffer.ToLower) Then
                                 ComboImport.Items.Add(Buffer)
                             End If

@@ -275,10 +275,8 @@ Public Class frmTrip
 	''' Each line's Top is taken from the line above, so the order of these blocks matters.
 	''' </summary>
 	Private Sub BuildScreen()
-		Dim y As Integer = 90
 		Dim ctl As Control
 		
-		Dim dy As Integer = 90
 		For Each ctl In Me.Controls
 			' This also sets PanelLower, which is resized again below to 26 + 24 = 50.
 			ctl.Height = Me.Client.Height
