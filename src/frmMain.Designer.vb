@@ -84,7 +84,7 @@ Partial Class frmMain
     Friend WithEvents colFrom As System.Windows.Forms.ColumnHeader
     Friend WithEvents MenuHome As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem15 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem16 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuLarge As System.Windows.Forms.MenuItem
     Friend WithEvents MenuDelete As System.Windows.Forms.MenuItem
     Friend WithEvents ButLock As System.Windows.Forms.Button
     Friend WithEvents MenuItem17 As System.Windows.Forms.MenuItem
@@ -165,7 +165,7 @@ Partial Class frmMain
         Me.MenuHome = New System.Windows.Forms.MenuItem
         Me.MenuItem15 = New System.Windows.Forms.MenuItem
         Me.MenuBuyNow = New System.Windows.Forms.MenuItem
-        Me.MenuItem16 = New System.Windows.Forms.MenuItem
+        Me.MenuLarge = New System.Windows.Forms.MenuItem
         Me.lblMsg = New System.Windows.Forms.Label
         Me.PanelCommand = New System.Windows.Forms.Panel
         Me.PanelCommand.SuspendLayout()
@@ -387,7 +387,7 @@ Partial Class frmMain
         '
         'MainMenu1
         '
-        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuFile, Me.MenuEdit, Me.MenuTools, Me.MenuHelp, Me.MenuItem16})
+        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuFile, Me.MenuEdit, Me.MenuTools, Me.MenuHelp, Me.MenuLarge})
         '
         'MenuFile
         '
@@ -616,11 +616,11 @@ Partial Class frmMain
         Me.MenuBuyNow.Index = 6
         Me.MenuBuyNow.Text = "&Buy Me Now"
         '
-        'MenuItem16
+        'MenuLarge
         '
-        Me.MenuItem16.Index = 4
-        Me.MenuItem16.Text = "Large"
-        Me.MenuItem16.Visible = False
+        Me.MenuLarge.Index = 4
+        Me.MenuLarge.Text = "Large"
+        Me.MenuLarge.Visible = False
         '
         'lblMsg
         '

@@ -1032,7 +1032,7 @@ Public Class frmMain
         End Try
     End Sub
 
-    Private Sub MenuItem16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem16.Click
+    Private Sub MenuLarge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuLarge.Click
         Dim myrow As DataRow
         Dim i As Integer
         Dim myCar As String = "ttt 123"

@@ -17,11 +17,11 @@ Partial Class frmOptions
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
-    Friend WithEvents Button2 As System.Windows.Forms.Button
-    Friend WithEvents Button7 As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents Button9 As System.Windows.Forms.Button
-    Friend WithEvents Button10 As System.Windows.Forms.Button
+    Friend WithEvents butClients As System.Windows.Forms.Button
+    Friend WithEvents butReasons As System.Windows.Forms.Button
+    Friend WithEvents butTypes As System.Windows.Forms.Button
+    Friend WithEvents butDrivers As System.Windows.Forms.Button
+    Friend WithEvents butCars As System.Windows.Forms.Button
     Friend WithEvents butClear As System.Windows.Forms.Button
     Friend WithEvents FinYear0 As System.Windows.Forms.RadioButton
     Friend WithEvents FinYear1 As System.Windows.Forms.RadioButton
@@ -34,11 +34,11 @@ Partial Class frmOptions
     Friend WithEvents chNote As System.Windows.Forms.CheckBox
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmOptions))
-        Me.Button2 = New System.Windows.Forms.Button
-        Me.Button7 = New System.Windows.Forms.Button
-        Me.Button1 = New System.Windows.Forms.Button
-        Me.Button9 = New System.Windows.Forms.Button
-        Me.Button10 = New System.Windows.Forms.Button
+        Me.butClients = New System.Windows.Forms.Button
+        Me.butReasons = New System.Windows.Forms.Button
+        Me.butTypes = New System.Windows.Forms.Button
+        Me.butDrivers = New System.Windows.Forms.Button
+        Me.butCars = New System.Windows.Forms.Button
         Me.butClear = New System.Windows.Forms.Button
         Me.FinYear3 = New System.Windows.Forms.RadioButton
         Me.FinYear2 = New System.Windows.Forms.RadioButton
@@ -52,55 +52,55 @@ Partial Class frmOptions
         Me.FinYear.SuspendLayout()
         Me.SuspendLayout()
         '
-        'Button2
+        'butClients
         '
-        Me.Button2.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.Button2.ForeColor = System.Drawing.Color.Black
-        Me.Button2.Location = New System.Drawing.Point(0, 24)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(108, 24)
-        Me.Button2.TabIndex = 4
-        Me.Button2.Text = "C&lients"
+        Me.butClients.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.butClients.ForeColor = System.Drawing.Color.Black
+        Me.butClients.Location = New System.Drawing.Point(0, 24)
+        Me.butClients.Name = "butClients"
+        Me.butClients.Size = New System.Drawing.Size(108, 24)
+        Me.butClients.TabIndex = 4
+        Me.butClients.Text = "C&lients"
         '
-        'Button7
+        'butReasons
         '
-        Me.Button7.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.Button7.ForeColor = System.Drawing.Color.Black
-        Me.Button7.Location = New System.Drawing.Point(216, 0)
-        Me.Button7.Name = "Button7"
-        Me.Button7.Size = New System.Drawing.Size(108, 24)
-        Me.Button7.TabIndex = 2
-        Me.Button7.Text = "&Reasons"
+        Me.butReasons.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.butReasons.ForeColor = System.Drawing.Color.Black
+        Me.butReasons.Location = New System.Drawing.Point(216, 0)
+        Me.butReasons.Name = "butReasons"
+        Me.butReasons.Size = New System.Drawing.Size(108, 24)
+        Me.butReasons.TabIndex = 2
+        Me.butReasons.Text = "&Reasons"
         '
-        'Button1
+        'butTypes
         '
-        Me.Button1.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.Button1.ForeColor = System.Drawing.Color.Black
-        Me.Button1.Location = New System.Drawing.Point(324, 0)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(108, 24)
-        Me.Button1.TabIndex = 3
-        Me.Button1.Text = "&Types"
+        Me.butTypes.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.butTypes.ForeColor = System.Drawing.Color.Black
+        Me.butTypes.Location = New System.Drawing.Point(324, 0)
+        Me.butTypes.Name = "butTypes"
+        Me.butTypes.Size = New System.Drawing.Size(108, 24)
+        Me.butTypes.TabIndex = 3
+        Me.butTypes.Text = "&Types"
         '
-        'Button9
+        'butDrivers
         '
-        Me.Button9.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.Button9.ForeColor = System.Drawing.Color.Black
-        Me.Button9.Location = New System.Drawing.Point(108, 0)
-        Me.Button9.Name = "Button9"
-        Me.Button9.Size = New System.Drawing.Size(108, 24)
-        Me.Button9.TabIndex = 1
-        Me.Button9.Text = "&Drivers"
+        Me.butDrivers.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.butDrivers.ForeColor = System.Drawing.Color.Black
+        Me.butDrivers.Location = New System.Drawing.Point(108, 0)
+        Me.butDrivers.Name = "butDrivers"
+        Me.butDrivers.Size = New System.Drawing.Size(108, 24)
+        Me.butDrivers.TabIndex = 1
+        Me.butDrivers.Text = "&Drivers"
         '
-        'Button10
+        'butCars
         '
-        Me.Button10.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.Button10.ForeColor = System.Drawing.Color.Black
-        Me.Button10.Location = New System.Drawing.Point(0, 0)
-        Me.Button10.Name = "Button10"
-        Me.Button10.Size = New System.Drawing.Size(108, 24)
-        Me.Button10.TabIndex = 0
-        Me.Button10.Text = "&Cars"
+        Me.butCars.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.butCars.ForeColor = System.Drawing.Color.Black
+        Me.butCars.Location = New System.Drawing.Point(0, 0)
+        Me.butCars.Name = "butCars"
+        Me.butCars.Size = New System.Drawing.Size(108, 24)
+        Me.butCars.TabIndex = 0
+        Me.butCars.Text = "&Cars"
         '
         'butClear
         '
@@ -214,11 +214,11 @@ Partial Class frmOptions
         Me.Controls.Add(Me.FinYear)
         Me.Controls.Add(Me.butPurchases)
         Me.Controls.Add(Me.butClear)
-        Me.Controls.Add(Me.Button10)
-        Me.Controls.Add(Me.Button9)
-        Me.Controls.Add(Me.Button1)
-        Me.Controls.Add(Me.Button7)
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.butCars)
+        Me.Controls.Add(Me.butDrivers)
+        Me.Controls.Add(Me.butTypes)
+        Me.Controls.Add(Me.butReasons)
+        Me.Controls.Add(Me.butClients)
         Me.ForeColor = System.Drawing.Color.Black
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)

@@ -96,22 +96,22 @@ Public Class frmOptions
         DataUpdate()
 
     End Sub
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+    Private Sub butReasons_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butReasons.Click
         kSelected = kReason
         StartImportForm()
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub butTypes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butTypes.Click
         kSelected = kType
         StartImportForm()
     End Sub
 
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
+    Private Sub butDrivers_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butDrivers.Click
         kSelected = kDriver
         StartImportForm()
     End Sub
 
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
+    Private Sub butCars_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butCars.Click
         kSelected = kCar
         StartImportForm()
     End Sub
@@ -135,7 +135,7 @@ Public Class frmOptions
         butClear.Enabled = myDS.T.Rows.Count > 0
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub butClients_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butClients.Click
         kSelected = kClient
         StartImportForm()
     End Sub

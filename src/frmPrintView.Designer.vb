@@ -22,7 +22,7 @@ Inherits System.Windows.Forms.Form
     Friend WithEvents butUp As System.Windows.Forms.Button
     Friend WithEvents ButAll As System.Windows.Forms.Button
     Friend WithEvents butDeselect As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents butDown As System.Windows.Forms.Button
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents listStored As System.Windows.Forms.ListBox
     Friend WithEvents butSave As System.Windows.Forms.Button
@@ -39,7 +39,7 @@ Inherits System.Windows.Forms.Form
         Me.butUp = New System.Windows.Forms.Button
         Me.ButAll = New System.Windows.Forms.Button
         Me.butDeselect = New System.Windows.Forms.Button
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.butDown = New System.Windows.Forms.Button
         Me.Label1 = New System.Windows.Forms.Label
         Me.listStored = New System.Windows.Forms.ListBox
         Me.butSave = New System.Windows.Forms.Button
@@ -117,16 +117,16 @@ Inherits System.Windows.Forms.Form
         Me.butDeselect.TabIndex = 4
         Me.ToolTip1.SetToolTip(Me.butDeselect, "Deselect all fields")
         '
-        'Button1
+        'butDown
         '
-        Me.Button1.ForeColor = System.Drawing.Color.Black
-        Me.Button1.ImageIndex = 1
-        Me.Button1.ImageList = Me.ImageList1
-        Me.Button1.Location = New System.Drawing.Point(210, 0)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(26, 26)
-        Me.Button1.TabIndex = 2
-        Me.ToolTip1.SetToolTip(Me.Button1, "Move field down")
+        Me.butDown.ForeColor = System.Drawing.Color.Black
+        Me.butDown.ImageIndex = 1
+        Me.butDown.ImageList = Me.ImageList1
+        Me.butDown.Location = New System.Drawing.Point(210, 0)
+        Me.butDown.Name = "butDown"
+        Me.butDown.Size = New System.Drawing.Size(26, 26)
+        Me.butDown.TabIndex = 2
+        Me.ToolTip1.SetToolTip(Me.butDown, "Move field down")
         '
         'Label1
         '
@@ -190,7 +190,7 @@ Inherits System.Windows.Forms.Form
         Me.Controls.Add(Me.butSave)
         Me.Controls.Add(Me.listStored)
         Me.Controls.Add(Me.Label1)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.butDown)
         Me.Controls.Add(Me.butDeselect)
         Me.Controls.Add(Me.ButAll)
         Me.Controls.Add(Me.butUp)

@@ -142,7 +142,7 @@ Public Class frmPrintView
     '=====================================================================================
     ' Move item down
     '=====================================================================================
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub butDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butDown.Click
         Dim MyItem As ListViewItem
         Dim iSelected As Integer
 
@@ -164,7 +164,7 @@ Public Class frmPrintView
             ListView1.Focus()
 
         Catch ex As Exception
-            MyCore.NotifyError("frmPrintView.Button1", ex.Message)
+            MyCore.NotifyError("frmPrintView.butDown", ex.Message)
         End Try
 
     End Sub
@@ -280,10 +280,10 @@ Public Class frmPrintView
             ' Up is allowed unless the item is first, down unless it is last.
             iSelected = ListView1.SelectedItems.Item(0).Index()
             butUp.Enabled = iSelected > 0
-            Button1.Enabled = iSelected < ListView1.Items.Count - 1
+            butDown.Enabled = iSelected < ListView1.Items.Count - 1
         Else
             butUp.Enabled = False
-            Button1.Enabled = False
+            butDown.Enabled = False
         End If
         ' show delete button if there are items and item selected
         If (listStored.Items.Count > 0) And (listStored.SelectedIndex >= 0) Then

@@ -57,7 +57,7 @@ Public Class SettingsTests
         Dim list As String = Path.Combine(Work, "cars.txt")
         File.WriteAllText(list, "Ute 1" & vbLf & vbLf & "van<2>" & vbLf & "~na~" & vbLf)
         Settings(New Action(Of Form)(Sub(f)
-                                         Press(f, "Button10")
+                                         Press(f, "butCars")
                                          f.Close()
                                      End Sub),
                  New Action(Of Form)(Sub(p)
