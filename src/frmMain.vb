@@ -744,6 +744,8 @@ Public Class frmMain
 
     Private Sub myPrintListing(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles myListing.PrintPage
         'Print report
+        Dim myHeadfont As New Font("Courier New", 8, FontStyle.Bold)
+        Dim myDetlfont As New Font("Courier New", 8)
         Try
             ' gPrintFirstTime is True only on the first page of a job. The line queue is filled
             ' once by the chosen report, and later pages keep draining it.
@@ -760,8 +762,6 @@ Public Class frmMain
                         gPrint.ReportByCar()
                 End Select
             End If
-            Dim myHeadfont As New Font("Courier New", 8, FontStyle.Bold)
-            Dim myDetlfont As New Font("Courier New", 8)
             Dim MyMaxLine As Integer
             Dim myText As String
             Dim MyLeft, MyTop As Single
@@ -808,8 +808,6 @@ Public Class frmMain
                 If CInt(MyTop) >= MyMaxLine AndAlso gPrint.QueCount > 0 Then
                     e.HasMorePages = True
                     gPrintFirstTime = False
-                    myHeadfont.Dispose()
-                    myDetlfont.Dispose()
                     Exit Sub
                 Else
                     e.HasMorePages = False
@@ -817,10 +815,11 @@ Public Class frmMain
                 End If
 
             End While
-            myHeadfont.Dispose()
-            myDetlfont.Dispose()
         Catch ex As Exception
             NotifyError("frmMain.myPrintPage", ex.Message)
+        Finally
+            myHeadfont.Dispose()
+            myDetlfont.Dispose()
         End Try
     End Sub
 
