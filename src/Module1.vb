@@ -421,7 +421,9 @@ Module Module1
                 'this is the object that will be used to preview the pages
                 PreView = New PrintPreviewDialog()
 
-                'Set the document
+                'Set the document, with a plain controller again: Mono's preview keeps the controller
+                'that an earlier preview left on it, and collects no pages then
+                xDoc.PrintController = New StandardPrintController()
                 PreView.Document = xDoc
                 PreView.UseAntiAlias = True
 

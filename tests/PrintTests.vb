@@ -115,6 +115,27 @@ Public Class PrintTests
     End Sub
 
     <Fact>
+    Public Sub ASecondPreviewFromTheMainWindowHoldsItsPage()
+        Data()
+        Dim pages As New List(Of Integer)
+        Dim preview As Action(Of Form) = Sub(f)
+                                             Dim control As PrintPreviewControl = All(f).OfType(Of PrintPreviewControl)().First()
+                                             control.Refresh()
+                                             pages.Add(CType(GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(control), Array).Length)
+                                             f.Close()
+                                         End Sub
+        OnUi(Sub()
+                 Dim main As Form = MainWindow()
+                 SelectId(main, 1)
+                 Press(main, "butPrintOne")
+                 SelectId(main, 4)
+                 Press(main, "butPrintOne")
+                 main.Dispose()
+             End Sub, "OK", preview, "OK", preview)
+        Assert.Equal({1, 1}, pages)
+    End Sub
+
+    <Fact>
     Public Sub TheBlankFormHasRowsForTripsAndPurchases()
         Data()
         Printer().ReportByCar()
