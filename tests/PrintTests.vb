@@ -121,7 +121,7 @@ Public Class PrintTests
         Dim preview As Action(Of Form) = Sub(f)
                                              Dim control As PrintPreviewControl = All(f).OfType(Of PrintPreviewControl)().First()
                                              control.Refresh()
-                                             pages.Add(CType(GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(control), Array).Length)
+                                             pages.Add(CType(Ctl(control, "page_infos"), Array).Length)
                                              f.Close()
                                          End Sub
         OnUi(Sub()
